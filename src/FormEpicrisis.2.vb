@@ -11,30 +11,28 @@ Partial Class FormEpicrisis
         ' Default table in DataBase 
 
         ' Arrange variable, set DataAdapter default object as nothing for test  
-        Dim MyDataAdapter_Patients As OleDb.OleDbDataAdapter = Nothing
+        Dim MyDataAdapter_Patients As FbDataAdapter = Nothing
 
         ' Create dataset objects for table in method level and 
         ' OleDb Transaction to connect to DataBase
         Dim DSPacients As DataSet
-        Dim MyOleDbTransactionPatients As OleDb.OleDbTransaction
+        Dim MyFbTransactionPatients As FbTransaction
 
         ' The DataSet table is always named PACIENT, whatever the query selects. Fill and the
         ' DataSource lookup must use the same name.
         Dim MainGridDB_Table As String = "PACIENT"
 
         ' Connect to base
-        Dim ConnectDB_Patients As OleDb.OleDbConnection = New OleDb.OleDbConnection(
-          "Provider=LCPI.IBProvider; data source=" & Dir_To_Connect_Pacients &
-          ";; ctype=win1251; user id=YOUR_DB_USER; " & _
-          "password=YOUR_DB_PASSWORD; auto_commit=true")
+        Dim ConnectDB_Patients As FbConnection = New FbConnection(
+          "data source=localhost; database=" & Dir_To_Connect_Pacients & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
 
-        ' Create OleDbCommand Select from table "PACIENT" without condition
-        Dim MyOleDbCommandFromPacients As OleDb.OleDbCommand = New OleDb.OleDbCommand(SQL_SELECT_From_Table)
+        ' Create FbCommand Select from table "PACIENT" without condition
+        Dim MyFbCommandFromPacients As FbCommand = New FbCommand(SQL_SELECT_From_Table)
 
         Try
-            MyOleDbCommandFromPacients.Connection = ConnectDB_Patients
+            MyFbCommandFromPacients.Connection = ConnectDB_Patients
             ' Arrange new MyDataAdapter_Patients as SQL SELECT statement
-            MyDataAdapter_Patients = New OleDb.OleDbDataAdapter(MyOleDbCommandFromPacients)
+            MyDataAdapter_Patients = New FbDataAdapter(MyFbCommandFromPacients)
         Catch ex As Exception
             ' If this step fails, the adapter stays Nothing. The Fill below then throws and
             ' returns False, so the user sees a second message.
@@ -50,16 +48,16 @@ Partial Class FormEpicrisis
             ConnectDB_Patients.Open()
             ' A command run on a connection with an open local transaction must carry that
             ' transaction, or ADO.NET throws.
-            MyOleDbTransactionPatients = ConnectDB_Patients.BeginTransaction()
+            MyFbTransactionPatients = ConnectDB_Patients.BeginTransaction()
 
-            ' Arige Transaction connection parameters from OleDbCommand to open connect
-            MyOleDbCommandFromPacients.Transaction = MyOleDbTransactionPatients
+            ' Arige Transaction connection parameters from FbCommand to open connect
+            MyFbCommandFromPacients.Transaction = MyFbTransactionPatients
 
             ' Fill don DS in cache
             MyDataAdapter_Patients.Fill(DSPacients, MainGridDB_Table)
 
             ' Commit Transaction and leave Connection
-            MyOleDbTransactionPatients.Commit()
+            MyFbTransactionPatients.Commit()
 
             ConnectDB_Patients.Close()
 

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports FirebirdSql.Data.FirebirdClient
 Imports System.Windows.Forms
 Imports System.IO
 Imports PdfSharp
@@ -17,8 +17,8 @@ Partial Public Class FormEpicrisis
         Dim WhatData As New Collection
         Dim i = 0
         Dim myReader As Object = Nothing
-        Dim myconnect As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=LCPI.IBProvider; data source=" & Dir_To_Connect_User & ";; ctype=win1251; user id=DB_USER; password=DB_PASSWORD; auto_commit=true")
-        Dim SqlCommand As OleDb.OleDbCommand = New OleDb.OleDbCommand("SELECT INDETALON, DISPERSION, NOTES, FDATE FROM EPICRISIS WHERE INDPAC=?;")
+        Dim myconnect As FbConnection = New FbConnection("data source=localhost; database=" & Dir_To_Connect_User & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
+        Dim SqlCommand As FbCommand = New FbCommand("SELECT INDETALON, DISPERSION, NOTES, FDATE FROM EPICRISIS WHERE INDPAC=?;")
         ' OLE DB binds "?" placeholders by position, so the order of Add calls must match the
         ' placeholders. The parameter name plays no part.
         SqlCommand.Parameters.AddWithValue("INDPAC", AskMessage)
@@ -98,8 +98,8 @@ M1:
         ' keeps the raw index. If it has several, the last one wins.
         While i <= lenmass
             Dim myReader2 As Object = Nothing
-            Dim myconnect2 As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=LCPI.IBProvider; data source=" & Dir_To_Connect_Tune & ";; ctype=win1251; user id=DB_USER; password=DB_PASSWORD; auto_commit=true")
-            Dim SqlCommand2 As OleDb.OleDbCommand = New OleDb.OleDbCommand("SELECT NAME, INDGROUP, DESCRIPTION FROM PREPARAT WHERE IND=?;")
+            Dim myconnect2 As FbConnection = New FbConnection("data source=localhost; database=" & Dir_To_Connect_Tune & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
+            Dim SqlCommand2 As FbCommand = New FbCommand("SELECT NAME, INDGROUP, DESCRIPTION FROM PREPARAT WHERE IND=?;")
             SqlCommand2.Parameters.AddWithValue("IND", DataMass(i, 0))
             myconnect2.Open()
             SqlCommand2.Connection = myconnect2
@@ -123,8 +123,8 @@ M1:
         ' query error column 2 becomes Nothing, and that row is left out of the grid.
         While i <= lenmass
             Dim myReader2 As Object = Nothing
-            Dim myconnect2 As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=LCPI.IBProvider; data source=" & Dir_To_Connect_Tune & ";; ctype=win1251; user id=DB_USER; password=DB_PASSWORD; auto_commit=true")
-            Dim SqlCommand2 As OleDb.OleDbCommand = New OleDb.OleDbCommand("SELECT NAME FROM PGROUP WHERE IND=?;")
+            Dim myconnect2 As FbConnection = New FbConnection("data source=localhost; database=" & Dir_To_Connect_Tune & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
+            Dim SqlCommand2 As FbCommand = New FbCommand("SELECT NAME FROM PGROUP WHERE IND=?;")
             SqlCommand2.Parameters.AddWithValue("IND", DataMass(i, 2))
             myconnect2.Open()
             SqlCommand2.Connection = myconnect2
@@ -186,8 +186,8 @@ M1:
         DataGridViewEpicrise.Columns("Notes").Visible = False
 
         Dim myReader3 As Object = Nothing
-        Dim myconnect3 As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=LCPI.IBProvider; data source=" & Dir_To_Connect_Tune & ";; ctype=win1251; user id=DB_USER; password=DB_PASSWORD; auto_commit=true")
-        Dim SqlCommand3 As OleDb.OleDbCommand = New OleDb.OleDbCommand("SELECT NAME, IND FROM PGROUP ORDER BY NAME;")
+        Dim myconnect3 As FbConnection = New FbConnection("data source=localhost; database=" & Dir_To_Connect_Tune & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
+        Dim SqlCommand3 As FbCommand = New FbCommand("SELECT NAME, IND FROM PGROUP ORDER BY NAME;")
         myconnect3.Open()
         SqlCommand3.Connection = myconnect3
         myReader3 = SqlCommand3.ExecuteReader

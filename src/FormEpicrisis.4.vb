@@ -191,7 +191,7 @@ Partial Public Class FormEpicrisis
             Dim BASET As Object
             ' Both database files are looked for under the same Base folder, one for patients and
             ' one for settings.
-            BASEPAC = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\Baseuser.fdb"
+            BASEPAC = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\baseuser.fdb"
             BASET = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\Basetune.fdb"
             ' Columns are cleared as well as rows, so GetEpicris rebuilds the grid layout on every
             ' load.
@@ -211,7 +211,7 @@ Partial Public Class FormEpicrisis
         ActivePacient = DataGridViewPacients("NAME", selrowindex).Value & " " & DataGridViewPacients("FIRSTNAME", selrowindex).Value & " - " & DataGridViewPacients("BIRTHDATE", selrowindex).Value
         Dim BASEPAC As Object
         Dim BASET As Object
-        BASEPAC = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\Baseuser.fdb"
+        BASEPAC = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\baseuser.fdb"
         BASET = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\Basetune.fdb"
         'Получили путь к таблице--- передаем его и код пациента Получаем таблицу после чего фильтруем её
         DataGridViewEpicrise.Rows.Clear()

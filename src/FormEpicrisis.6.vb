@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports FirebirdSql.Data.FirebirdClient
 Partial Public Class FormEpicrisis
     Inherits System.Windows.Forms.Form
 
@@ -598,8 +598,8 @@ Partial Public Class FormEpicrisis
     Function DeleteEpecriseItems(Dir_To_Connect_Pacients, SQL_command_string)
         ' auto_commit=true makes the delete permanent as soon as ExecuteNonQuery returns. There is
         ' no separate commit step. ctype sets the connection's character set to win1251.
-        Dim Connect_To_Pacient_Base As New OleDbConnection("Provider=LCPI.IBProvider; data source=" & Dir_To_Connect_Pacients & ";; ctype=win1251; user id=surgeon; password=YOUR_DB_PASSWORD; auto_commit=true")
-        Dim mycommand As New OleDbCommand(SQL_command_string)
+        Dim Connect_To_Pacient_Base As New FbConnection("data source=localhost; database=" & Dir_To_Connect_Pacients & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
+        Dim mycommand As New FbCommand(SQL_command_string)
         Try
 
             Connect_To_Pacient_Base.Open()

@@ -487,8 +487,8 @@ Public Class FormSetting
 
     Private WithEvents WC As New WebClient
 
-    Private VersionURL = "https://downloads.example/fileadmin/Downloads/ReportHuman/AppReportVersion.txt"
-    Private InstallAppURL = "https://downloads.example/fileadmin/Downloads/ReportHuman/Screen_Report_Setup.msi"
+    Private VersionURL = My.Settings.VersionURL
+    Private InstallAppURL = My.Settings.InstallAppURL
 
     Private VersionLocation = Path.Combine(Path.GetTempPath(), "AppReportVersion.txt")
     Private InstallAppLocation = Path.Combine(Path.GetTempPath(), "Screen_Report_Setup.msi")

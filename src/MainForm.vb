@@ -1620,6 +1620,15 @@ Public Class MainForm
 		Me.Enabled = True
 		Me.Refresh()
 
+		BackupImagesMassAdd()
+
+
+		LoadPanel.Visible = False
+
+	End Sub
+
+	Public Sub BackupImagesMassAdd()
+
 		Try
 
 			' Nothing is stored once the index reaches 99. The index is clamped to 0 and then
@@ -1632,9 +1641,6 @@ Public Class MainForm
 		Catch ex As Exception
 			ID_BackupImagesMass -= 1
 		End Try
-
-
-		LoadPanel.Visible = False
 
 	End Sub
 

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports FirebirdSql.Data.FirebirdClient
 ''' <summary>
 ''' Pick-patient dialog. Its grid is bound to a DataTable whose column order comes from the SELECT
 ''' in the Load handler: 0 IND, 1 NAME, 2 FIRSTNAME, 3 PATNAME, 4 BIRTHDATE.
@@ -121,16 +121,16 @@ Public Class RegistrationCheck
     ''' opening, reading or committing fails.
     ''' </summary>
     Public Function GetPacients(ByVal Dir_To_Connect_Pacients, ByVal SQL_SELECT_From_Table, ByVal Table_Name)
-        Dim ibDA As OleDbDataAdapter = Nothing
+        Dim ibDA As FbDataAdapter = Nothing
         Dim ds As DataSet
-        Dim ibTran As System.Data.OleDb.OleDbTransaction
+        Dim ibTran As FbTransaction
         Dim Table_Pacients As String = "PACIENT"
         ' The database text is read with the win1251 code page.
-        Dim ibConn As New OleDb.OleDbConnection("Provider=LCPI.IBProvider; data source=" & Dir_To_Connect_Pacients & ";" & "; ctype=win1251; user id=surgeon; password=DB_PASSWORD; auto_commit=true")
-        Dim cmdSelectR0 As OleDb.OleDbCommand = New OleDb.OleDbCommand(SQL_SELECT_From_Table)
+        Dim ibConn As New FbConnection("data source=localhost; database=" & Dir_To_Connect_Pacients & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
+        Dim cmdSelectR0 As FbCommand = New FbCommand(SQL_SELECT_From_Table)
         Try
             cmdSelectR0.Connection = ibConn
-            ibDA = New OleDb.OleDbDataAdapter(cmdSelectR0)
+            ibDA = New FbDataAdapter(cmdSelectR0)
         Catch ex As Exception
             MsgBox(ex.Message & My.Resources.MyStrings.ErrorXFE04_MsgBox)
         End Try

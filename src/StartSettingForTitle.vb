@@ -5,9 +5,9 @@ Public Class StartSettingForTitle
     ''' </summary>
     Private Sub StartSettingForTitle_Load(sender As Object, e As System.EventArgs) Handles MyBase.FormClosed
 
-        MainForm.Message_Title_Name = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\MVS\ScreenReport\1.0\UserSetting", "Title_Name", " ")
+        MainForm.Message_Title_Name = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title_Name", " ")
 
-        MainForm.Message_Title_Datum = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\MVS\ScreenReport\1.0\UserSetting", "Title_Datum", " ")
+        MainForm.Message_Title_Datum = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title_Datum", " ")
 
     End Sub
 
@@ -26,14 +26,14 @@ Public Class StartSettingForTitle
         End If
 
 
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\MVS\ScreenReport\1.0\UserSetting", "Title_Name", TextBox_Message_Name.Text)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title_Name", TextBox_Message_Name.Text)
 
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\MVS\ScreenReport\1.0\UserSetting", "Title_Datum", TextBox_Message_Datum.Text)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title_Datum", TextBox_Message_Datum.Text)
 
         ' Reading back hands MainForm exactly what is now stored.
-        MainForm.Message_Title_Name = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\MVS\ScreenReport\1.0\UserSetting", "Title_Name", " ")
+        MainForm.Message_Title_Name = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title_Name", " ")
 
-        MainForm.Message_Title_Datum = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\MVS\ScreenReport\1.0\UserSetting", "Title_Datum", " ")
+        MainForm.Message_Title_Datum = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title_Datum", " ")
 
 
         Me.Close()
@@ -44,7 +44,7 @@ Public Class StartSettingForTitle
         Dim theFonts = Me.Font
         Me.Font = New Drawing.Font(theFonts.Name, 8.25 * MainForm.FontCoeff, FontStyle.Regular)
         Me.SetDesktopLocation(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width / 2 - Me.Width / 2, System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height / 2 - Me.Height / 2)
-        TextBox_Message_Name.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\MVS\ScreenReport\1.0\UserSetting", "Title_Name", " ")
+        TextBox_Message_Name.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title_Name", " ")
 
         ' The date always starts as today, while the name comes from the registry.
         TextBox_Message_Datum.Text = DateTime.Today
