@@ -260,6 +260,7 @@ M1:
         DataGridViewEpicrise.ColumnHeadersHeight = 30 * MainForm.FontCoeff
         ' Row 7 of the layout is collapsed to zero height.
         TableLayoutPanel1.RowStyles(7).Height = 0
+        TimerBlinkButton.Enabled = True
 
         Try
             ' Falls back to 6 when the setting cannot be read.

@@ -24,9 +24,7 @@ Namespace Microsoft.Office.Interop.Word
         wdColorYellow = 65535
         wdColorLightYellow = 10092543
         wdColorOrange = 26367
-        wdColorPink = 16711935
         wdColorViolet = 8388736
-        wdColorGray25 = 12632256
         wdColorGray50 = 8421504
         wdColorGray70 = 5000268
     End Enum
