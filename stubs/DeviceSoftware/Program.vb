@@ -12,10 +12,6 @@
 '     (e.g. "devsw\base\baseuser.fdb" in /srv for FOLDER /srv/devsw), and the server opens it as
 '     given. So FOLDER's parent must be writable by the server's user, firebird.
 '
-' The program opens the patient base under two spellings, "\base\baseuser.fdb" and
-' "\base\Baseuser.fdb", one file on Windows. Here "\base\Baseuser.fdb" is a symbolic link to
-' "\base\baseuser.fdb" so that both spellings reach the same database.
-'
 ' Text is stored the way that software stores it: read with charset win1251, and a German umlaut
 ' kept as its Windows-1252 byte, so it reads as a Cyrillic letter ("Müller" is stored as
 ' "Mьller"); the program's Chek_String turns it back.
@@ -154,10 +150,6 @@ Module Program
     }
 
     <DllImport("libc", SetLastError:=True)>
-    Private Function symlink(target As String, linkPath As String) As Integer
-    End Function
-
-    <DllImport("libc", SetLastError:=True)>
     Private Function chmod(path As String, mode As UInteger) As Integer
     End Function
 
@@ -209,7 +201,6 @@ Module Program
         CreateDatabase(tuneDb, TuneDdl)
         FillTuneDatabase(tuneDb)
         FbConnection.ClearAllPools()
-        LinkSecondSpelling(folder & "\base\Baseuser.fdb", userDb)
 
         Dim program = WriteProgramFile(folder, software)
         WriteRegistry(software, program, folder)
@@ -396,24 +387,6 @@ Module Program
         If value Is Nothing Then Return DBNull.Value
         Return value
     End Function
-
-    ' On Windows "\base\Baseuser.fdb" and "\base\baseuser.fdb" are one file; here a symbolic
-    ' link (in the same directory, with a relative target) makes the second spelling reach it.
-    Sub LinkSecondSpelling(linkPath As String, target As String)
-        Dim info As New FileInfo(linkPath)
-        If info.Exists OrElse Directory.Exists(linkPath) Then
-            If (info.Attributes And FileAttributes.ReparsePoint) = FileAttributes.ReparsePoint Then
-                File.Delete(linkPath)
-            Else
-                Console.WriteLine("warning: " & linkPath & " exists and is not a link; left as it is")
-                Return
-            End If
-        End If
-        If symlink(Path.GetFileName(target), linkPath) <> 0 Then
-            Throw New IOException("symlink " & linkPath & " failed (errno " & Marshal.GetLastWin32Error() & ")")
-        End If
-        Console.WriteLine("linked " & linkPath & " -> " & Path.GetFileName(target))
-    End Sub
 
     ' ---- Program file and registry
 
