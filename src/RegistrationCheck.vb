@@ -218,7 +218,7 @@ Public Class RegistrationCheck
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Soft", "Indagatr")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "InstallPack", "Indagator/Indagator Psyche")
             FormEpicrisis.Soft_Version = "Indagatr"
-            getnames = "Indagator"
+            getnames = "Indagatr"
         End If
         If FormSetting.GetInstalProgramms("Mediator") = True Then
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Soft", "Mediator")

@@ -55,6 +55,11 @@ Module Ui
         End Try
     End Function
 
+    ''' <summary>A grid that the form keeps protected.</summary>
+    Public Function Grid(form As Object, name As String) As DataGridView
+        Return form.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(form)
+    End Function
+
     Public Sub Click(target As Object, handler As String)
         CallOn(target, handler, Nothing, EventArgs.Empty)
     End Sub
