@@ -3,6 +3,7 @@
 ''' band (medical 0.31 / 0.425 / 0.82, food Apfel 0.35, Karotte 0.42, Zimt 1.25).
 ''' </summary>
 Public Class ExportTests
+    Implements IDisposable
 
     Private ReadOnly Epi As FormEpicrisis
 
@@ -12,6 +13,10 @@ Public Class ExportTests
         My.Computer.Registry.SetValue(Key, "FoodlistColors", "False")
         Epi = PatientTests.EpicrisisOn(1, "Müller Anna (Maria) ")
         OnDate(New Date(2024, 1, 15), 100)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Epi.Close()
     End Sub
 
     Private Sub OnDate(day As Date, threshold As Integer)

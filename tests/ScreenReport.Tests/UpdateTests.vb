@@ -24,12 +24,16 @@ Public Class UpdateTests
     <Fact>
     Public Sub NewerVersion_IsDownloaded_ProgramClosesAndExplorerStartsInstaller()
         Dim f = SettingsAt(Server & "AppReportVersion.txt")
+        ' The toolbar would close a second after the installer starts; the test keeps it open.
+        Dim interval = Main.TimerSlowClose.Interval
+        Main.TimerSlowClose.Interval = 60000
         Dim texts = Answering(Sub()
                                   Click(f, "ButtonGetUpdate_Click")
                                   Pump(10000, Function() Main.TimerSlowClose.Enabled)
                               End Sub, DialogResult.OK, DialogResult.OK, DialogResult.OK)
         Dim closing = Main.TimerSlowClose.Enabled
         Main.TimerSlowClose.Enabled = False
+        Main.TimerSlowClose.Interval = interval
         Main.CloseProgram = False
         Assert.StartsWith(ScreenReport.My.Resources.MyStrings.ThereLaterVersion & "9.9.9.9", texts(0))
         Assert.Contains(ScreenReport.My.Resources.MyStrings.ProgramWillBeClosed, texts)
