@@ -67,6 +67,30 @@ Public Class ReportTests
         Assert.Equal(Screen.PrimaryScreen.Bounds.Size, shot.Size)
     End Sub
 
+    ''' <summary>Holds a key on the X server while the program's own timer watches the keyboard.</summary>
+    Private Shared Sub HoldKey(key As String, until As Func(Of Boolean))
+        Using press = Process.Start("xdotool", "keydown " & key & " sleep 1.5 keyup " & key)
+            Pump(5000, until)
+            press.WaitForExit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintKey_PutsFullScreenShotIntoReport()
+        HoldKey("Print", Function() Pictures(Report()).Count = 2)
+        Pump(3000, Function() Not Forms.OkCopyToReport.Visible)
+        Assert.Equal(Screen.PrimaryScreen.Bounds.Size, Pictures(Report()).Last().Size)
+    End Sub
+
+    <Fact>
+    Public Sub F12Key_OpensCropScreen()
+        HoldKey("F12", Function() Forms.FormScreen.Visible)
+        Assert.True(Forms.FormScreen.Visible)
+        Assert.Equal(Screen.PrimaryScreen.Bounds.Size, Forms.FormScreen.PictureBoxClippers.Image.Size)
+        Click(Main, "ToolCancel_Click")
+        Main.Visible = True
+    End Sub
+
     <Fact>
     Public Sub ReportHeldOrMissing_QuickShotWarnsAccessClosed()
         File.Delete(Main.TempWordName)
