@@ -170,7 +170,7 @@ Namespace Microsoft.Office.Interop.Word
                     Case "picture"
                         Blocks.Add(New Picture With {.Png = Convert.FromBase64String(e.Value)})
                     Case "table"
-                        Dim t As New Table(Me)
+                        Dim t As New Table
                         For Each r In e.Elements("row")
                             t.RowList.Add(r.Elements("cell").Select(AddressOf Cell.FromXml).ToArray())
                         Next
@@ -360,7 +360,7 @@ Namespace Microsoft.Office.Interop.Word
         End Sub
 
         Public Function Add(Range As Range, NumRows As Integer, NumColumns As Integer) As Table
-            Dim t As New Table(Doc)
+            Dim t As New Table
             For r = 1 To NumRows
                 t.RowList.Add(Enumerable.Range(0, NumColumns).Select(Function(c) New Cell).ToArray())
             Next
@@ -375,7 +375,7 @@ Namespace Microsoft.Office.Interop.Word
         Public ReadOnly Property Rows As Rows
         Public ReadOnly Property Range As Range
 
-        Friend Sub New(doc As Document)
+        Friend Sub New()
             Rows = New Rows(Me)
             Range = New Range(Me)
         End Sub
