@@ -48,7 +48,7 @@ Partial Class OkCopyToReport
         Me.Name = "OkCopyToReport"
         Me.Opacity = 0.85R
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.ResumeLayout(False)
 
     End Sub

@@ -7,7 +7,6 @@ Public Class OkCopyToReport
     Public globalt As Integer = 0
 
     Private Sub OkCopyToReport_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
-        Me.Location = New Point(0, 0)
         TimerClose.Enabled = True
     End Sub
 
