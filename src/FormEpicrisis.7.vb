@@ -6,10 +6,6 @@ Partial Public Class FormEpicrisis
     Private WordApp As Word.Application
 
     Private Sub ButtonExportMedEpicris_Click(sender As Object, e As EventArgs) Handles ButtonExportMedEpicris.Click
-        If MainForm.CheckFileProcess(MainForm.TempWordName) = False Then
-            MainForm.MessageGenerator("Acces Close", "")
-            Exit Sub
-        End If
         Dim ColorForGood, ColorForNeutral, ColorForBadly As Word.WdColor
         If My.Settings.DefaultColor = True Then
             ColorForGood = WordColor("Grün")
@@ -20,57 +16,49 @@ Partial Public Class FormEpicrisis
             ColorForNeutral = My.Settings.NormalColor
             ColorForBadly = My.Settings.BadColor
         End If
-        Dim DocWord As Word.Document = OpenReportTable()
-        Dim calcc As Integer = 0
-        Try
-            For g = 0 To lenGrpMass
-                If FullGrpMass(g, 1) <> "23" And FullGrpMass(g, 1) <> "58" Then
-                    FlagErrorAdd = False
-                    Serching_Table_Pacients_Universal(FullGrpMass(g, 0), FullGrpMass(g, 1), ActivePacient, ColorForGood, ColorForNeutral, ColorForBadly, TTFount, DocWord, Nothing, Nothing, Nothing, calcc)
-                    ' calcc bleibt 0, bis eine Gruppe Zeilen geschrieben hat.
-                    If FlagErrorAdd = False Then calcc += 1
-                End If
-            Next
-        Catch ex As Exception
-            CloseReport(DocWord, False)
-            MainForm.MessageGenerator("Error Word", ex.Message)
-            Exit Sub
-        End Try
-        CloseReport(DocWord, calcc > 0)
+        ExportToReport(Function(DocWord)
+                           Dim calcc As Integer = 0
+                           For g = 0 To lenGrpMass
+                               If FullGrpMass(g, 1) <> "23" And FullGrpMass(g, 1) <> "58" Then
+                                   FlagErrorAdd = False
+                                   Serching_Table_Pacients_Universal(FullGrpMass(g, 0), FullGrpMass(g, 1), ActivePacient, ColorForGood, ColorForNeutral, ColorForBadly, TTFount, DocWord, Nothing, Nothing, Nothing, calcc)
+                                   ' calcc bleibt 0, bis eine Gruppe Zeilen geschrieben hat.
+                                   If FlagErrorAdd = False Then calcc += 1
+                               End If
+                           Next
+                           Return calcc > 0
+                       End Function)
     End Sub
 
     Private Sub ButtonExportProduktEpicris_Click(sender As Object, e As EventArgs) Handles ButtonExportProduktEpicris.Click
-        If MainForm.CheckFileProcess(MainForm.TempWordName) = False Then
-            MainForm.MessageGenerator("Acces Close", "")
-            Exit Sub
-        End If
         Dim GoodName As String = "Grün", NeutralName As String = "Dunkelorange", BadName As String = "Rote"
         If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "FoodlistColors", "False") = "True" Then
             GoodName = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "FoodListGoodColor", GoodName)
             NeutralName = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "FoodListNormalColor", NeutralName)
             BadName = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "FoodListBedColor", BadName)
         End If
-        Dim DocWord As Word.Document = OpenReportTable()
-        Try
-            For g = 0 To lenGrpMass
-                If FullGrpMass(g, 1) = "23" Or FullGrpMass(g, 1) = "58" Then
-                    Serching_Table_Pacients_Food(FullGrpMass(g, 0), ActivePacient, WordColor(GoodName), WordColor(NeutralName), WordColor(BadName), TTFount, DocWord, Nothing, Nothing, Nothing)
-                End If
-            Next
-        Catch ex As Exception
-            CloseReport(DocWord, False)
-            MainForm.MessageGenerator("Error Word", ex.Message)
-            Exit Sub
-        End Try
-        ' Die Tabelle beginnt mit einer leeren Zeile; mehr Zellen heißt, es wurde etwas geschrieben.
-        CloseReport(DocWord, MyTableWord.Range.Cells.Count > 2)
+        ExportToReport(Function(DocWord)
+                           For g = 0 To lenGrpMass
+                               If FullGrpMass(g, 1) = "23" Or FullGrpMass(g, 1) = "58" Then
+                                   Serching_Table_Pacients_Food(FullGrpMass(g, 0), ActivePacient, WordColor(GoodName), WordColor(NeutralName), WordColor(BadName), TTFount, DocWord, Nothing, Nothing, Nothing)
+                               End If
+                           Next
+                           ' Die Tabelle beginnt mit einer leeren Zeile; mehr Zellen heißt, es wurde etwas geschrieben.
+                           Return MyTableWord.Range.Cells.Count > 2
+                       End Function)
     End Sub
 
     ''' <summary>
-    ''' Opens the report in Word and adds a two-column table at its end: MyTableWord, which the
-    ''' export routines fill.
+    ''' The frame of both exports: the report must be free; it is opened in Word with a two-column
+    ''' table at its end, MyTableWord, which WriteGroups fills. The report is saved only when
+    ''' WriteGroups wrote something; otherwise it stays as it was and the user is told that nothing
+    ''' was selected. After a failure it stays as it was too, and the error is shown.
     ''' </summary>
-    Function OpenReportTable() As Word.Document
+    Sub ExportToReport(WriteGroups As Func(Of Word.Document, Boolean))
+        If MainForm.CheckFileProcess(MainForm.TempWordName) = False Then
+            MainForm.MessageGenerator("Acces Close", "")
+            Exit Sub
+        End If
         LoadPanel.Visible = True
         Me.Refresh()
         WordApp = New Word.Application
@@ -79,20 +67,22 @@ Partial Public Class FormEpicrisis
         DocWord.Activate()
         WordApp.Selection.EndOf()
         MyTableWord = DocWord.Tables.Add(WordApp.Selection.Range, 1, 2)
-        Return DocWord
-    End Function
-
-    ''' <summary>
-    ''' Saves the report only when something was written; otherwise it stays as it was and the
-    ''' user is told that nothing was selected.
-    ''' </summary>
-    Sub CloseReport(DocWord As Word.Document, Written As Boolean)
-        If Written = True Then DocWord.SaveAs(MainForm.TempWordName)
+        Dim Written As Boolean = False, Failure As String = Nothing
+        Try
+            Written = WriteGroups(DocWord)
+        Catch ex As Exception
+            Failure = ex.Message
+        End Try
+        If Written = True And Failure Is Nothing Then DocWord.SaveAs(MainForm.TempWordName)
         DocWord.Close(False)
         WordApp.Quit(False)
         WordApp = Nothing
         LoadPanel.Visible = False
-        If Written = False Then MainForm.MessageGenerator("Error No Select", "")
+        If Failure IsNot Nothing Then
+            MainForm.MessageGenerator("Error Word", Failure)
+        ElseIf Written = False Then
+            MainForm.MessageGenerator("Error No Select", "")
+        End If
     End Sub
 
     ''' <summary>
