@@ -165,4 +165,22 @@ Public Class PatientTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub PickPatient_MissingDatabase_GivesMessageAndCloses()
+        Dim base = My.Computer.Registry.GetValue(DeviceKey, "Base", "")
+        My.Computer.Registry.SetValue(DeviceKey, "Base", base & "-missing")
+        ' Closing the pick dialog asks whether to quit; Yes is answered and the quit taken back.
+        Main.TimerFormMonitoring.Enabled = False
+        Try
+            Dim texts = Answering(Sub() Forms.RegistrationCheck.ShowDialog(), DialogResult.OK, DialogResult.Yes)
+            Assert.Equal({ScreenReport.My.Resources.MyStrings.ErrorNoSelect_MsgBox, ScreenReport.My.Resources.MyStrings.RealyClose}, texts)
+            Assert.False(Forms.RegistrationCheck.Visible)
+            Assert.True(Main.CloseProgram)
+        Finally
+            Main.CloseProgram = False
+            Main.TimerFormMonitoring.Enabled = True
+            My.Computer.Registry.SetValue(DeviceKey, "Base", base)
+        End Try
+    End Sub
+
 End Class
