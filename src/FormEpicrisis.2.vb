@@ -14,7 +14,7 @@ Partial Class FormEpicrisis
         Dim MyDataAdapter_Patients As FbDataAdapter = Nothing
 
         ' Create dataset objects for table in method level and 
-        ' OleDb Transaction to connect to DataBase
+        ' Firebird transaction to connect to DataBase
         Dim DSPacients As DataSet
         Dim MyFbTransactionPatients As FbTransaction
 

@@ -19,7 +19,7 @@ Partial Public Class FormEpicrisis
         Dim myReader As Object = Nothing
         Dim myconnect As FbConnection = New FbConnection("data source=localhost; database=" & Dir_To_Connect_User & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
         Dim SqlCommand As FbCommand = New FbCommand("SELECT INDETALON, DISPERSION, NOTES, FDATE FROM EPICRISIS WHERE INDPAC=?;")
-        ' OLE DB binds "?" placeholders by position, so the order of Add calls must match the
+        ' Firebird binds "?" placeholders by position, so the order of Add calls must match the
         ' placeholders. The parameter name plays no part.
         SqlCommand.Parameters.AddWithValue("INDPAC", AskMessage)
         myconnect.Open()

@@ -596,8 +596,9 @@ Partial Public Class FormEpicrisis
     ''' text is run exactly as passed in.
     ''' </summary>
     Function DeleteEpecriseItems(Dir_To_Connect_Pacients, SQL_command_string)
-        ' auto_commit=true makes the delete permanent as soon as ExecuteNonQuery returns. There is
-        ' no separate commit step. ctype sets the connection's character set to win1251.
+        ' Without a transaction of its own the command commits, so the delete is permanent as soon as
+        ' ExecuteNonQuery returns. There is no separate commit step. charset sets the connection's
+        ' character set to win1251.
         Dim Connect_To_Pacient_Base As New FbConnection("data source=localhost; database=" & Dir_To_Connect_Pacients & "; charset=win1251; user id=surgeon; password=DB_PASSWORD")
         Dim mycommand As New FbCommand(SQL_command_string)
         Try
