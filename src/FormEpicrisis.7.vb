@@ -22,7 +22,7 @@ Partial Public Class FormEpicrisis
                                If FullGrpMass(g, 1) <> "23" And FullGrpMass(g, 1) <> "58" Then
                                    FlagErrorAdd = False
                                    Serching_Table_Pacients_Universal(FullGrpMass(g, 0), FullGrpMass(g, 1), ActivePacient, ColorForGood, ColorForNeutral, ColorForBadly, TTFount, DocWord, Nothing, Nothing, Nothing, calcc)
-                                   ' calcc bleibt 0, bis eine Gruppe Zeilen geschrieben hat.
+                                   ' calcc stays 0 until a group has written rows.
                                    If FlagErrorAdd = False Then calcc += 1
                                End If
                            Next
@@ -43,7 +43,7 @@ Partial Public Class FormEpicrisis
                                    Serching_Table_Pacients_Food(FullGrpMass(g, 0), ActivePacient, WordColor(GoodName), WordColor(NeutralName), WordColor(BadName), TTFount, DocWord, Nothing, Nothing, Nothing)
                                End If
                            Next
-                           ' Die Tabelle beginnt mit einer leeren Zeile; mehr Zellen heißt, es wurde etwas geschrieben.
+                           ' The table starts with one empty row; more cells mean that something was written.
                            Return MyTableWord.Range.Cells.Count > 2
                        End Function)
     End Sub

@@ -28,7 +28,7 @@ Partial Public Class MainForm
 		TitleLine(Message_Header, 24, True)
 		TitleLine(Message_Title, 16, True)
 
-		' Das Titelbild aus den Einstellungen, sonst das mitgelieferte.
+		' The title picture from the settings, else the one shipped with the program.
 		If My.Settings.DirToMainImage <> Nothing AndAlso File.Exists(My.Settings.DirToMainImage) Then
 			WordApp.Selection.InlineShapes.AddPicture(My.Settings.DirToMainImage)
 		Else
@@ -143,7 +143,7 @@ Partial Public Class MainForm
 		ElseIf ArrowToolStripMenuItem.Checked Then
 			gr.DrawLine(redBrushes, PointX, PointY, e.X, e.Y)
 		ElseIf GelbStiftToolStripMenuItem.Checked Then
-			' Der ganze Strich des Markers, danach beginnt er neu.
+			' The marker's whole stroke; after it a new stroke begins.
 			Dim Points(curveCollectionXY.Count - 1) As Point
 			For i = 1 To curveCollectionXY.Count
 				Points(i - 1) = curveCollectionXY(i)

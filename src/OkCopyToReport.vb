@@ -12,7 +12,7 @@ Public Class OkCopyToReport
 
     Private Sub TimerClose_Tick(sender As Object, e As System.EventArgs) Handles TimerClose.Tick
         globalt += 1
-        ' 8 Ticks zu 100 ms
+        ' 8 ticks of 100 ms
         If globalt >= 8 Then
             TimerClose.Enabled = False
             Me.Close()

@@ -211,6 +211,24 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub Shutdown_SavesSettings()
+        Dim saving = 0
+        Dim handler As System.Configuration.SettingsSavingEventHandler = Sub(s, e)
+                                                                             saving += 1
+                                                                             ' The runner's own user.config stays untouched.
+                                                                             e.Cancel = True
+                                                                         End Sub
+        AddHandler ScreenReport.My.MySettings.Default.SettingsSaving, handler
+        Try
+            ' The program's end: the main form's message loop is over and the application raises Shutdown.
+            CallOn(ScreenReport.My.MyProject.Application, "OnShutdown")
+        Finally
+            RemoveHandler ScreenReport.My.MySettings.Default.SettingsSaving, handler
+        End Try
+        Assert.Equal(1, saving)
+    End Sub
+
+    <Fact>
     Public Sub Pdf_OfReport_HasTitlePageAndScreenshotPage()
         Main.ExportImageToWord(New Bitmap(300, 200), "Notiz")
         Dim pdf = Path.Combine(Environment.CurrentDirectory, "Bericht.pdf")
