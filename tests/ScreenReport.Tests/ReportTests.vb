@@ -211,10 +211,12 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Shutdown_SavesSettings()
+    Public Sub Shutdown_SavesSettings_ValuesAtTheirDefaultToo()
         Dim saving = 0
+        Dim written As Object = Nothing
         Dim handler As System.Configuration.SettingsSavingEventHandler = Sub(s, e)
                                                                              saving += 1
+                                                                             written = ScreenReport.My.MySettings.Default.PropertyValues("BadColorColor").SerializedValue
                                                                              ' The runner's own user.config stays untouched.
                                                                              e.Cancel = True
                                                                          End Sub
@@ -226,6 +228,7 @@ Public Class ReportTests
             RemoveHandler ScreenReport.My.MySettings.Default.SettingsSaving, handler
         End Try
         Assert.Equal(1, saving)
+        Assert.Equal("Red", written)
     End Sub
 
     <Fact>
