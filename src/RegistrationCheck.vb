@@ -24,8 +24,11 @@ Public Class RegistrationCheck
         Dim FindedText As String
         Dim A1 As Integer
         Dim A2 As Integer
-        ' An empty box shows every row again and clears the selection, without touching the
-        ' binding.
+        ' Every search runs over all patients; the rows that don't match are left out through the
+        ' table's view, which filters the bound grid.
+        DirectCast(Me.DataGridViewPacients.DataSource, DataTable).DefaultView.RowFilter = ""
+        Dim Hidden_IND As New List(Of String)
+        ' An empty box shows every row again and clears the selection.
         If Me.TextBoxSearh.Text = "" Then
             For PacientIndex = 0 To Me.DataGridViewPacients.Rows.Count - 1 Step +1
                 Me.DataGridViewPacients.Rows(PacientIndex).Visible = True
@@ -43,17 +46,9 @@ Public Class RegistrationCheck
 
         leng = Len(Text_To_Find)
         With DirectCast(Me.DataGridViewPacients.DataSource, DataTable)
-            ' Binding must be suspended while rows are hidden, because a bound DataGridView throws
-            ' if the row at the currency manager's position is made invisible.
-            Dim cm As CurrencyManager = DirectCast(Me.DataGridViewPacients.BindingContext(DirectCast(Me.DataGridViewPacients.DataSource, DataTable)), CurrencyManager)
-            cm.SuspendBinding()
             If Not (Text_To_Find = Nothing) Then
 
                 Me.DataGridViewPacients.Visible = True
-                ' Every row is hidden first, and the loop below shows only the matches.
-                For PacientIndex = 0 To CountOfPacientVisible - 1 Step +1
-                    Me.DataGridViewPacients.Rows(PacientIndex).Visible = False
-                Next PacientIndex
 
                 For RowIndex = 0 To CountOfPacientVisible - 1 Step +1
 
@@ -94,7 +89,7 @@ Public Class RegistrationCheck
                             Me.DataGridViewPacients.Rows(RowIndex).Visible = True
                             FindedTextCol3 = Me.TextBoxSearh.Text
                         Else
-                            Me.DataGridViewPacients.Rows(RowIndex).Visible = False
+                            Hidden_IND.Add(Me.DataGridViewPacients(0, RowIndex).Value)
                         End If
                     Else
 
@@ -102,15 +97,14 @@ Public Class RegistrationCheck
                             Me.DataGridViewPacients.Rows(RowIndex).Visible = True
                             FindedTextCol3 = Me.TextBoxSearh.Text
                         Else
-                            Me.DataGridViewPacients.Rows(RowIndex).Visible = False
+                            Hidden_IND.Add(Me.DataGridViewPacients(0, RowIndex).Value)
                         End If
                     End If
                 Next RowIndex
 
             End If
 
-            ' Must run after the loop, or the grid stays detached from the table.
-            cm.ResumeBinding()
+            If Hidden_IND.Count > 0 Then .DefaultView.RowFilter = "IND NOT IN (" & String.Join(",", Hidden_IND) & ")"
         End With
     End Sub
 #End Region

@@ -51,6 +51,31 @@ Public Class PatientTests
     End Sub
 
     <Fact>
+    Public Sub PickPatient_Search_FiltersTheList_FoundPatientIsSelected()
+        Dim pick = Forms.RegistrationCheck
+        pick.Show()
+        Dim rows = Grid(pick, "DataGridViewPacients")
+        pick.TextBoxSearh.Text = "j"
+        Assert.Equal({"Jäger", "Schröder"}, VisibleNames(rows, "NAME").OrderBy(Function(n) n))
+        pick.CheckBoxSerch.Checked = True
+        pick.TextBoxSearh.Text = "w"
+        Assert.Equal({"Weiß"}, VisibleNames(rows, "NAME"))
+        pick.TextBoxSearh.Text = "xyz"
+        Assert.Empty(VisibleNames(rows, "NAME"))
+        pick.TextBoxSearh.Text = ""
+        Assert.Equal(5, VisibleNames(rows, "NAME").Count)
+        Assert.False(rows.Columns("IND").Visible)
+        pick.CheckBoxSerch.Checked = False
+        pick.TextBoxSearh.Text = "schr"
+        rows.CurrentCell = rows.Rows(0).Cells("NAME")
+        pick.selected()
+        Assert.Equal(4, Main.SelectedPatient_ID)
+        Assert.Contains("Schröder Jürgen", Main.Text)
+        pick.StartPageRealyClose = False
+        pick.Close()
+    End Sub
+
+    <Fact>
     Public Sub Epicrisis_FromToolbar_LoadsChosenPatientsFindings()
         Main.SelectedPatient_ID = 1
         Main.SelectedPatient_Name_LastName_Date = "Müller Anna (Maria) "
