@@ -27,11 +27,9 @@ Public Class RegistrationCheck
         ' Every search runs over all patients; the rows that don't match are left out through the
         ' table's view, which filters the bound grid.
         DirectCast(Me.DataGridViewPacients.DataSource, DataTable).DefaultView.RowFilter = ""
-        Dim Hidden_IND As New List(Of String)
         ' An empty box shows every row again and clears the selection.
         If Me.TextBoxSearh.Text = "" Then
             For PacientIndex = 0 To Me.DataGridViewPacients.Rows.Count - 1 Step +1
-                Me.DataGridViewPacients.Rows(PacientIndex).Visible = True
                 Me.DataGridViewPacients.Rows(PacientIndex).Selected = False
             Next PacientIndex
             Exit Sub
@@ -46,6 +44,7 @@ Public Class RegistrationCheck
 
         leng = Len(Text_To_Find)
         With DirectCast(Me.DataGridViewPacients.DataSource, DataTable)
+            Dim Hidden_IND As New List(Of String)
             If Not (Text_To_Find = Nothing) Then
 
                 Me.DataGridViewPacients.Visible = True
@@ -86,7 +85,6 @@ Public Class RegistrationCheck
 
                     If Me.CheckBoxSerch.Checked = True Then
                         If FindIndexCol1 = 0 Or FindIndexCol2 = 0 Or FindIndexCol3 = 0 Or FindIndexCol4 = 0 Then
-                            Me.DataGridViewPacients.Rows(RowIndex).Visible = True
                             FindedTextCol3 = Me.TextBoxSearh.Text
                         Else
                             Hidden_IND.Add(Me.DataGridViewPacients(0, RowIndex).Value)
@@ -94,7 +92,6 @@ Public Class RegistrationCheck
                     Else
 
                         If FindIndexCol1 <> -1 Or FindIndexCol2 <> -1 Or FindIndexCol3 <> -1 Or FindIndexCol4 <> -1 Then
-                            Me.DataGridViewPacients.Rows(RowIndex).Visible = True
                             FindedTextCol3 = Me.TextBoxSearh.Text
                         Else
                             Hidden_IND.Add(Me.DataGridViewPacients(0, RowIndex).Value)
