@@ -69,6 +69,7 @@ Partial Class FormEpicrisis
             Return True
 
         Catch ex As Exception
+            ConnectDB_Patients.Close()
             MsgBox(ex.Message + My.Resources.MyStrings.ErrorXFE02_MsgBox)
             Return False
 

@@ -77,20 +77,16 @@ M1:
         End While
         ComboBoxDate.Items.Clear()
         FormDataSelect.CheckedListBoxDate.Items.Clear()
-        For N = 1 To WhatData.Count Step 1
-            ComboBoxDate.Items.Add(WhatData(N))
-            FormDataSelect.CheckedListBoxDate.Items.Add(WhatData(N))
+        ' The dates are added in date order, so the last item is the latest date.
+        For Each N In WhatData.Cast(Of Object).OrderBy(Function(D) D)
+            ComboBoxDate.Items.Add(N)
+            FormDataSelect.CheckedListBoxDate.Items.Add(N)
         Next
-        ' Sorted orders by displayed text, so the last item is the greatest text, which is not
-        ' always the latest date.
-        ComboBoxDate.Sorted = True
         ComboBoxDate.SelectedIndex = ComboBoxDate.Items.Count - 1
         ' With no dates, SetItemChecked gets index -1 and throws. The empty Catch absorbs that,
         ' leaving nothing checked.
         Try
-            ComboBoxDate.Sorted = True
             ComboBoxDate.SelectedIndex = ComboBoxDate.Items.Count - 1
-            FormDataSelect.CheckedListBoxDate.Sorted = True
             FormDataSelect.CheckedListBoxDate.SetItemChecked(FormDataSelect.CheckedListBoxDate.Items.Count - 1, True)
         Catch ex As Exception
         End Try

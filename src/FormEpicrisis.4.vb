@@ -183,9 +183,9 @@ Partial Public Class FormEpicrisis
     Sub TakeAlredySelectedPacient(ByVal IND, ByVal DATA)
         Dim BSADQ As Object = DATA
         ActivePacient = BSADQ
-        ' If the Soft registry value is absent, the default "NO" skips loading, but ActivePacient
-        ' has already been replaced by DATA.
-        Soft_Version = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Soft", "NO")
+        ' If the Soft registry value or its whole key is absent, "NO" skips loading, but
+        ' ActivePacient has already been replaced by DATA.
+        Soft_Version = If(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Soft", "NO"), "NO")
         If Soft_Version <> "NO" Then
             Dim BASEPAC As Object
             Dim BASET As Object

@@ -136,7 +136,7 @@ Partial Public Class FormEpicrisis
 
         ' Only when both resource categories are found are their places swapped, which reverses
         ' their sorted order.
-        If NahSpice <> Nothing And NahSpices <> Nothing Then
+        If NahSpice IsNot Nothing And NahSpices IsNot Nothing Then
             Dim snd As String = MassSubStr(NahSpice)
             MassSubStr(NahSpice) = MassSubStr(NahSpices)
             MassSubStr(NahSpices) = snd

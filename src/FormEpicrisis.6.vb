@@ -611,6 +611,8 @@ Partial Public Class FormEpicrisis
             Connect_To_Pacient_Base.Close()
             Return True
         Catch ex As Exception
+            mycommand.Dispose()
+            Connect_To_Pacient_Base.Close()
             MsgBox(ex.Message & My.Resources.MyStrings.ErrorXFE03_MsgBox, MsgBoxStyle.Critical)
 
             Return False

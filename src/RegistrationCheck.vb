@@ -138,6 +138,7 @@ Public Class RegistrationCheck
             Table_Name.DataSource = ds.Tables(Table_Pacients)
             GetPacients = True
         Catch ex As Exception
+            ibConn.Close()
             MsgBox(ex.Message & My.Resources.MyStrings.ErrorXFE05_MsgBox)
             GetPacients = False
         End Try
@@ -350,23 +351,23 @@ Public Class RegistrationCheck
     End Sub
     Private Sub DataGridViewPacients_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) _
        Handles DataGridViewPacients.CellDoubleClick
-        Me.StartPageRealyClose = False
         ' Nothing is selected and the form stays open when the document check fails.
         If MainForm.CheckFileProcess(MainForm.TempWordName) = False Then
             MainForm.MessageGenerator("Acces Close", "")
             Exit Sub
         End If
+        Me.StartPageRealyClose = False
         selected()
         Me.ButtonSelection.Enabled = False
         Me.Visible = False
         Me.Close()
     End Sub
     Private Sub ButtonSelection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSelection.Click
-        Me.StartPageRealyClose = False
         If MainForm.CheckFileProcess(MainForm.TempWordName) = False Then
             MainForm.MessageGenerator("Acces Close", "")
             Exit Sub
         End If
+        Me.StartPageRealyClose = False
         Me.Visible = False
         selected()
         Me.ButtonSelection.Enabled = False
@@ -401,6 +402,7 @@ Public Class RegistrationCheck
 
             Try
                 MainForm.TempWordName = openFileWord.FileName
+                Me.StartPageRealyClose = False
                 Me.Close()
             Catch ex As Exception
                 MainForm.PlayAudioPung()

@@ -76,6 +76,20 @@ Public Class PatientTests
     End Sub
 
     <Fact>
+    Public Sub PickPatient_OpenDocument_TakesItAndClosesWithoutQuitQuestion()
+        Dim chosen = IO.Path.Combine(Environment.CurrentDirectory, "Vorher.doc")
+        IO.File.Copy(Main.TempWordName, chosen, True)
+        Dim pick = Forms.RegistrationCheck
+        pick.Show()
+        ' A quit question, were it asked, is answered No and keeps the dialog open.
+        Dim texts = AnsweringFile(chosen, Sub() Click(pick, "ButtonOpen_Click"), DialogResult.OK, DialogResult.No)
+        Assert.Single(texts)
+        Assert.Equal(chosen, Main.TempWordName)
+        Assert.False(pick.Visible)
+        Assert.False(Main.CloseProgram)
+    End Sub
+
+    <Fact>
     Public Sub Epicrisis_FromToolbar_LoadsChosenPatientsFindings()
         Main.SelectedPatient_ID = 1
         Main.SelectedPatient_Name_LastName_Date = "Müller Anna (Maria) "
@@ -92,6 +106,11 @@ Public Class PatientTests
         Assert.Contains("Organe", groups)
         Assert.Contains("Lebensmittel", groups)
         Assert.Equal(3, dates)
+        ' The latest date is preselected and ticked, also where its text sorts before an older one.
+        Dim other = EpicrisisOn(3, "Özdemir Elif (Zeynep) ")
+        Assert.Equal(#2024-04-09#, other.ComboBoxDate.SelectedItem)
+        Assert.Equal({#2024-04-09#}, Forms.FormDataSelect.CheckedListBoxDate.CheckedItems.Cast(Of Date))
+        other.Close()
     End Sub
 
     <Fact>
