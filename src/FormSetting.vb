@@ -4,7 +4,7 @@ Imports System.Net
 Public Class FormSetting
 
     Public Function ChekinstallSoft()
-        Dim RetutnValue As String = ""
+        Dim RetutnValue As String = "NO"
         Dim TryEx As String = ""
         TryEx = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\Indagatr\1.0\Path", "Meta Run String", "")
         If My.Computer.FileSystem.FileExists(TryEx) Then RetutnValue = "Indagator"
@@ -568,15 +568,20 @@ Public Class FormSetting
     Private Sub WC_DownloadProgressChanged(ByVal sender As Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles WC.DownloadProgressChanged
         ProgressBar1.Value = e.ProgressPercentage
         LabelSaveSetting.Text = My.Resources.MyStrings.Downloading & " " & CStr(Math.Round(CDbl(CDbl(e.BytesReceived / 1024) / 1024), 1)) & " Mb "
-        If ProgressBar1.Value = ProgressBar1.Maximum Then
-            Me.Refresh()
-            LabelSaveSetting.Text = My.Resources.MyStrings.StartInstallPack
-            Me.Refresh()
-            Threading.Thread.Sleep(500)
-            MainForm.CloseProgram = True
-            needUpdate = True
-            Me.Close()
+    End Sub
+    Private Sub WC_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles WC.DownloadFileCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+            MakePanelSave(False)
+            Exit Sub
         End If
+        Me.Refresh()
+        LabelSaveSetting.Text = My.Resources.MyStrings.StartInstallPack
+        Me.Refresh()
+        Threading.Thread.Sleep(500)
+        MainForm.CloseProgram = True
+        needUpdate = True
+        Me.Close()
     End Sub
 
     Private Sub GutColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GutColor.Click

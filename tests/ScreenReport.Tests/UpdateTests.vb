@@ -13,9 +13,9 @@ Public Class UpdateTests
     End Sub
 
     ''' <summary>The settings form, made anew so that it reads the addresses from the settings.</summary>
-    Private Shared Function SettingsAt(versionUrl As String) As FormSetting
+    Private Shared Function SettingsAt(versionUrl As String, Optional installUrl As String = Server & "Screen_Report_Setup.msi") As FormSetting
         Global.ScreenReport.My.MySettings.Default.VersionURL = versionUrl
-        Global.ScreenReport.My.MySettings.Default.InstallAppURL = Server & "Screen_Report_Setup.msi"
+        Global.ScreenReport.My.MySettings.Default.InstallAppURL = installUrl
         Forms.FormSetting = Nothing
         Forms.FormSetting.Show()
         Return Forms.FormSetting
@@ -59,6 +59,16 @@ Public Class UpdateTests
         Dim f = SettingsAt("http://127.0.0.1:9/AppReportVersion.txt")
         Dim texts = Answering(Sub() Click(f, "ButtonGetUpdate_Click"), DialogResult.OK)
         Assert.Single(texts)
+        Assert.False(f.PanelSave.Visible)
+        f.Close()
+
+        ' A newer version is announced, but the installer's server does not answer.
+        f = SettingsAt(Server & "AppReportVersion.txt", "http://127.0.0.1:9/Screen_Report_Setup.msi")
+        texts = Answering(Sub()
+                              Click(f, "ButtonGetUpdate_Click")
+                              Pump(5000, Function() Not f.PanelSave.Visible)
+                          End Sub, DialogResult.OK, DialogResult.OK)
+        Assert.Equal(2, texts.Count)
         Assert.False(f.PanelSave.Visible)
         f.Close()
     End Sub
