@@ -640,17 +640,18 @@ Public Class FormSetting
 
     Private Sub my_KPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TextBoxMaxNorm.KeyPress, TextBoxMinNorn.KeyPress
         Dim keyChar As Char = e.KeyChar
+        Dim DecimalSeparator As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
         If Char.IsDigit(keyChar) Or Char.IsPunctuation(keyChar) Then
             If Char.IsPunctuation(keyChar) Then
-                If (sender.text.contains(",")) Then
+                If (sender.text.contains(DecimalSeparator)) Then
                     e.Handled = True
                     Beep()
                 Else
-                    e.KeyChar = ","
+                    e.KeyChar = DecimalSeparator
                 End If
             End If
             If Char.IsDigit(keyChar) Then
-                If (sender.SelectionStart > sender.Text.Length - 3 And sender.Text.IndexOf(",") >= 0 And sender.Text.IndexOf(",") + 4 = sender.Text.Length) AndAlso Asc(keyChar) <> 8 Then
+                If (sender.SelectionStart > sender.Text.Length - 3 And sender.Text.IndexOf(DecimalSeparator) >= 0 And sender.Text.IndexOf(DecimalSeparator) + 4 = sender.Text.Length) AndAlso Asc(keyChar) <> 8 Then
                     e.Handled = True
                     Beep()
 
