@@ -8,8 +8,9 @@ Public Class FormScreen
 
     Private Sub PictureBoxClippers_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxClippers.MouseMove
         If MainForm.Flag_SchereTool = True Then
-            Dim Standdocumente As Icon = My.Resources.CUT_PNG
-            Me.Cursor = New Cursor(Standdocumente.Handle)
+            ' Made once and kept, not anew on every move.
+            Static Standdocumente As Icon = My.Resources.CUT_PNG, Schere As New Cursor(Standdocumente.Handle)
+            Me.Cursor = Schere
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
@@ -18,8 +19,10 @@ Public Class FormScreen
                 MainForm.PointY1 = e.Y
                 Me.Cursor = Cursors.PanSE
                 PictureBoxClippers.Refresh()
-                PictureBoxClippers.CreateGraphics.DrawRectangle(MainForm.LightBluePen, MainForm.PointX, MainForm.PointY, e.X - MainForm.PointX, e.Y - MainForm.PointY)
-                PictureBoxClippers.CreateGraphics.DrawRectangle(MainForm.DarkBluePen, MainForm.PointX - 1, MainForm.PointY - 1, e.X + 2 - MainForm.PointX, e.Y + 2 - MainForm.PointY)
+                Using g = PictureBoxClippers.CreateGraphics
+                    g.DrawRectangle(MainForm.LightBluePen, MainForm.PointX, MainForm.PointY, e.X - MainForm.PointX, e.Y - MainForm.PointY)
+                    g.DrawRectangle(MainForm.DarkBluePen, MainForm.PointX - 1, MainForm.PointY - 1, e.X + 2 - MainForm.PointX, e.Y + 2 - MainForm.PointY)
+                End Using
             End If
         Else
             MainForm.PointX = e.X
@@ -33,7 +36,7 @@ Public Class FormScreen
             If MainForm.PointX > MainForm.PointX1 Then
                 MainForm.RechtangelWidth = MainForm.PointX - MainForm.PointX1
                 MainForm.PointX = MainForm.PointX1
-            ElseIf MainForm.PointX < MainForm.PointX1 Then
+            Else
                 MainForm.PointX = MainForm.PointX
                 MainForm.RechtangelWidth = MainForm.PointX1 - MainForm.PointX
             End If
@@ -41,7 +44,7 @@ Public Class FormScreen
             If MainForm.PointY > MainForm.PointY1 Then
                 MainForm.RechtangelHeight = MainForm.PointY - MainForm.PointY1
                 MainForm.PointY = MainForm.PointY1
-            ElseIf MainForm.PointY < MainForm.PointY1 Then
+            Else
                 MainForm.PointY = MainForm.PointY
                 MainForm.RechtangelHeight = MainForm.PointY1 - MainForm.PointY
             End If

@@ -115,15 +115,18 @@ Public Class MainForm
 			' Word opens the temp report invisibly and writes a copy under the chosen name.
 			' The temp file stays where it was.
 			WordApp = New Word.Application
-			Dim WordDokument As Word.Document = WordApp.Documents.Open(TempWordName)
+			Try
+				Dim WordDokument As Word.Document = WordApp.Documents.Open(TempWordName)
 
 
-			WordApp.Visible = False
-			WordDokument.Activate()
-			WordDokument.SaveAs(savefilename)
-			WordDokument.Close(True)
-			WordDokument = Nothing
-			WordApp.Quit(True)
+				WordApp.Visible = False
+				WordDokument.Activate()
+				WordDokument.SaveAs(savefilename)
+				WordDokument.Close(True)
+				WordDokument = Nothing
+			Finally
+				WordApp.Quit(True)
+			End Try
 
 			WordApp = Nothing
 
@@ -167,10 +170,12 @@ Public Class MainForm
 
 		' задаем метод копировния
 		' в нашем случае мы копируем часть изображения с монитора
+		gr.Dispose()
 		gr = Graphics.FromImage(bm)
 
 		' Only the primary screen's area is copied unless a wider size is passed in.
 		gr.CopyFromScreen(StartPointX, StartPointY, 0, 0, New Size(Width, Height))
+		gr.Dispose()
 
 		Return bm
 
@@ -583,8 +588,9 @@ Public Class MainForm
 	End Sub
 
 	''' <summary>
-	''' Returns "Cancel" only when the user cancels; every other path returns Nothing. If the
-	''' report already has its own name, the user is only told where it is and nothing is asked.
+	''' Returns "Cancel" only when the user cancels, in the question or in the save dialog; every
+	''' other path returns Nothing. If the report already has its own name, the user is only told
+	''' where it is and nothing is asked.
 	''' </summary>
 	Public Function SaveFileOrNot(ByVal AskMessage)
 
@@ -650,8 +656,10 @@ Public Class MainForm
 						End Try
 
 					ElseIf (result = DialogResult.Yes) Then
-						' User pressed Yes button.
-						OlpenSaveDialog()
+						' User pressed Yes button. Cancelling the save dialog cancels the close too.
+						If OlpenSaveDialog() = "False" Then
+							Return "Cancel"
+						End If
 
 						Try
 							WordApp = New Word.Application
@@ -722,6 +730,8 @@ Public Class MainForm
 			' check is last file save
 			If SaveFileOrNot(My.Resources.MyStrings.SaveFileOrNot0_MessageBox + vbNewLine + My.Resources.MyStrings.SaveFileOrNot1_MessageBox + vbNewLine + My.Resources.MyStrings.SaveFileOrNot2_MessageBox + vbNewLine + My.Resources.MyStrings.SaveFileOrNot3_MessageBox) = "Cancel" Then
 				e.Cancel = True
+				' The form stays open, so the hotkeys and form checks stay on.
+				Exit Sub
 			End If
 
 			TimerKeyboardMonitoring.Enabled = False
@@ -752,7 +762,9 @@ Public Class MainForm
 				PictureBoxClippers.Refresh()
 
 				' рисуем квадрат
-				PictureBoxClippers.CreateGraphics.DrawRectangle(DarkBluePen, PointX - 1, PointY - 1, e.X + 2 - PointX, e.Y + 2 - PointY)
+				Using g = PictureBoxClippers.CreateGraphics
+					g.DrawRectangle(DarkBluePen, PointX - 1, PointY - 1, e.X + 2 - PointX, e.Y + 2 - PointY)
+				End Using
 
 				eX = e.X
 				eY = e.Y
@@ -775,7 +787,9 @@ Public Class MainForm
 				PictureBoxClippers.Refresh()
 
 				' рисуем квадрат
-				PictureBoxClippers.CreateGraphics.DrawRectangle(redBrushes, PointX, PointY, e.X - PointX, e.Y - PointY)
+				Using g = PictureBoxClippers.CreateGraphics
+					g.DrawRectangle(redBrushes, PointX, PointY, e.X - PointX, e.Y - PointY)
+				End Using
 
 				eX = e.X
 				eY = e.Y
@@ -797,7 +811,9 @@ Public Class MainForm
 				PictureBoxClippers.Refresh()
 
 				' рисуем овал
-				PictureBoxClippers.CreateGraphics.DrawEllipse(DarkBluePen, PointX - 1, PointY - 1, e.X + 2 - PointX, e.Y + 2 - PointY)
+				Using g = PictureBoxClippers.CreateGraphics
+					g.DrawEllipse(DarkBluePen, PointX - 1, PointY - 1, e.X + 2 - PointX, e.Y + 2 - PointY)
+				End Using
 
 				eX = e.X
 				eY = e.Y
@@ -819,7 +835,9 @@ Public Class MainForm
 				PictureBoxClippers.Refresh()
 
 				' рисуем овал
-				PictureBoxClippers.CreateGraphics.DrawEllipse(redBrushes, PointX, PointY, e.X - PointX, e.Y - PointY)
+				Using g = PictureBoxClippers.CreateGraphics
+					g.DrawEllipse(redBrushes, PointX, PointY, e.X - PointX, e.Y - PointY)
+				End Using
 
 				eX = e.X
 				eY = e.Y
@@ -837,7 +855,9 @@ Public Class MainForm
 
 				PictureBoxClippers.Refresh()
 
-				PictureBoxClippers.CreateGraphics.DrawLine(redBrushes, PointX, PointY, e.X, e.Y)
+				Using g = PictureBoxClippers.CreateGraphics
+					g.DrawLine(redBrushes, PointX, PointY, e.X, e.Y)
+				End Using
 
 				eX = e.X
 				eY = e.Y
@@ -873,7 +893,9 @@ Public Class MainForm
 
 				' Each move adds only the segment since the last point, and there is no
 				' Refresh here, so the marker strokes stay on screen as they build up.
-				PictureBoxClippers.CreateGraphics.DrawCurve(YellouBrushes, Points)
+				Using g = PictureBoxClippers.CreateGraphics
+					g.DrawCurve(YellouBrushes, Points)
+				End Using
 
 				Exit Sub
 			End If
@@ -904,9 +926,9 @@ Public Class MainForm
 					TimerFullScreenShot.Enabled = False
 					PlayAudioPung()
 
+				Else
+					ShowDialogFulScreen()
 				End If
-
-				ShowDialogFulScreen()
 
 		End Select
 
@@ -1440,9 +1462,9 @@ Public Class MainForm
 	Private Sub MyBase_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
 
 		If PanelPics.VerticalScroll.Visible = True Then
-			' Scrolls in steps of 50 pixels. Scrolling up stops at 0.
+			' Scrolls in steps of 50 pixels. Scrolling down stops at Maximum, up at 0.
 			If e.Delta <= 0 Then
-				PanelPics.VerticalScroll.Value = PanelPics.VerticalScroll.Value + 50
+				PanelPics.VerticalScroll.Value = Math.Min(PanelPics.VerticalScroll.Value + 50, PanelPics.VerticalScroll.Maximum)
 			Else
 				If PanelPics.VerticalScroll.Value - 50 < 0 Then
 					PanelPics.VerticalScroll.Value = 0

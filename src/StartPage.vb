@@ -42,6 +42,8 @@ Public Class StartPage
 
         If MainForm.CheckFileProcess(MainForm.TempWordName) = False Then
             MainForm.MessageGenerator("Acces Close", "")
+            ' The start page is shown again, so the user can try again.
+            Me.Visible = True
 
         Else
 

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The report jobs: start, new report, open a report, quick shot, crop, mark-up, sending the
-''' picture, settings, PDF and the close question.
+''' The report jobs: start, new report, open a report, quick shot, crop, mark-up, scrolling the
+''' picture, sending it, settings, PDF and the close question.
 ''' </summary>
 Public Class ReportTests
 
@@ -35,6 +35,30 @@ Public Class ReportTests
         AnsweringFile(chosen, Sub() saved = Main.OlpenSaveDialog(), DialogResult.OK)
         Assert.Equal(chosen, saved)
         Assert.Equal(Texts(r), Texts(Report(chosen)))
+
+        ' From the start page: a patient picked, then the report held while the title dialog is
+        ' open (a name beside it makes the rename test fail). The start page comes back after the
+        ' message.
+        Dim blocker = Main.DefaultTempWordName & "§&&§&OberonReportTempFile§&§&§&"
+        Try
+            Dim texts = Answering(Sub() Click(Forms.StartPage, "ButtonDatenbank_Click"),
+                                  New Action(Of Form)(Sub(f)
+                                                          Grid(f, "DataGridViewPacients").CurrentCell = Grid(f, "DataGridViewPacients").Rows(0).Cells("NAME")
+                                                          Click(f, "ButtonSelection_Click")
+                                                      End Sub),
+                                  New Action(Of Form)(Sub(f)
+                                                          File.WriteAllText(blocker, "")
+                                                          f.DialogResult = DialogResult.OK
+                                                      End Sub),
+                                  DialogResult.OK)
+            Assert.Equal(ScreenReport.My.Resources.MyStrings.AccesClose_MsgBox, texts.Last())
+            Assert.True(Forms.StartPage.Visible)
+        Finally
+            File.Delete(blocker)
+            Forms.StartPage.StartPageRealyClose = False
+            Forms.StartPage.Close()
+            Main.Visible = True
+        End Try
     End Sub
 
     <Fact>
@@ -249,6 +273,34 @@ Public Class ReportTests
         AnsweringFile(chosen, Sub() Main.SaveFileOrNot("?"), DialogResult.Yes, DialogResult.OK)
         Assert.True(File.Exists(chosen))
         Assert.False(File.Exists(Main.TempWordName))
+
+        ' Closing the program, Yes, then the save dialog cancelled: the program stays with its
+        ' report, and the hotkeys stay on.
+        Fresh()
+        Main.Flag_PicturesEditMode = False
+        Dim closing As New FormClosingEventArgs(CloseReason.UserClosing, False)
+        Answering(Sub() CallOn(Main, "MainForm_Close", Nothing, closing), DialogResult.Yes, DialogResult.Cancel)
+        Assert.True(closing.Cancel)
+        Assert.True(File.Exists(Main.TempWordName))
+        Assert.True(Main.TimerKeyboardMonitoring.Enabled)
+        Assert.True(Main.TimerFormMonitoring.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub MouseWheel_ScrollsTallPictureToTheBottomAndBackToTheTop()
+        StartEditing(100, 3000)
+        Main.PictureBoxClippers.Size = New Size(100, 3000)
+        Main.PanelPics.Visible = True
+        Main.PerformLayout()
+        Assert.True(Main.PanelPics.VerticalScroll.Visible)
+        For i = 1 To 80
+            CallOn(Main, "MyBase_MouseWheel", Nothing, New MouseEventArgs(MouseButtons.None, 0, 10, 10, -120))
+        Next
+        Assert.Equal(Main.PanelPics.VerticalScroll.Maximum, Main.PanelPics.VerticalScroll.Value)
+        For i = 1 To 80
+            CallOn(Main, "MyBase_MouseWheel", Nothing, New MouseEventArgs(MouseButtons.None, 0, 10, 10, 120))
+        Next
+        Assert.Equal(0, Main.PanelPics.VerticalScroll.Value)
     End Sub
 
 End Class
