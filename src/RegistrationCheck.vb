@@ -374,9 +374,11 @@ Public Class RegistrationCheck
         Me.Close()
     End Sub
     ''' <summary>
-    ''' Only hides the form. FormClosing is not raised, so there is no quit question.
+    ''' Only hides the form. Hiding ends the dialog and raises FormClosing, so the flag is cleared
+    ''' first: there is no quit question.
     ''' </summary>
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
+        Me.StartPageRealyClose = False
         Me.ButtonSelection.Enabled = False
         Me.Visible = False
     End Sub

@@ -76,7 +76,7 @@ Public Class PatientTests
     End Sub
 
     <Fact>
-    Public Sub PickPatient_OpenDocument_TakesItAndClosesWithoutQuitQuestion()
+    Public Sub PickPatient_OpenDocumentOrCancel_ClosesWithoutQuitQuestion()
         Dim chosen = IO.Path.Combine(Environment.CurrentDirectory, "Vorher.doc")
         IO.File.Copy(Main.TempWordName, chosen, True)
         Dim pick = Forms.RegistrationCheck
@@ -87,6 +87,10 @@ Public Class PatientTests
         Assert.Equal(chosen, Main.TempWordName)
         Assert.False(pick.Visible)
         Assert.False(Main.CloseProgram)
+
+        texts = Answering(Sub() Forms.RegistrationCheck.ShowDialog(), New Action(Of Form)(Sub(f) Click(f, "ButtonCancel_Click")), DialogResult.No)
+        Assert.Single(texts)
+        Assert.False(Forms.RegistrationCheck.Visible)
     End Sub
 
     <Fact>
