@@ -244,7 +244,7 @@ M1:
     Private Sub FormEpicrisis_close(sender As Object, e As EventArgs) Handles Me.FormClosing
         Timerword.Enabled = False
     End Sub
-    Private Sub FormEpicrisis_Activated(sender As Object, e As EventArgs) Handles Me.SizeChanged
+    Private Sub FormEpicrisis_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
 
     End Sub
 

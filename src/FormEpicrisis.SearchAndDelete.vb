@@ -135,7 +135,7 @@ Partial Public Class FormEpicrisis
     ''' CheckBoxSelectAll sets. The flag is read from CurrentRow, not e.RowIndex, and any exception
     ''' during the toggle is ignored.
     ''' </summary>
-    Private Sub DataGridViewEpicrise_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewEpicrise.CellClick
+    Private Sub DataGridViewEpicrise_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewEpicrise.CellClick
         Try
             If MainForm.WorkModus = "WORD" Then
 
@@ -572,7 +572,7 @@ Partial Public Class FormEpicrisis
         Panel1.Visible = False
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Me.Visible = False
         MainForm.Show()
         Me.Close()

@@ -1,6 +1,6 @@
 Public Class FormScreen
 
-    Private Sub PictureBoxClippers_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxClippers.MouseDown
+    Private Sub PictureBoxClippers_MouseDownKeepImage(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxClippers.MouseDown
         MainForm.BeforeImage = New Bitmap(PictureBoxClippers.Image)
         MainForm.BeforeImageForRestore = New Bitmap(PictureBoxClippers.Image)
         MainForm.BackToolStrip.Enabled = True

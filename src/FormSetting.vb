@@ -624,7 +624,7 @@ Public Class FormSetting
         End If
     End Sub
 
-    Private Sub RadioButtonStandard_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonStandard.Click
+    Private Sub RadioButtonStandard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonStandard.Click
         If RadioButtonStandard.Checked = True Then
             My.Settings.DefaultColor = True
         End If
@@ -638,7 +638,7 @@ Public Class FormSetting
 
     End Sub
 
-    Private Sub my_KPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TextBoxMaxNorm.KeyPress, TextBoxMinNorn.KeyPress
+    Private Sub TextBoxNorm_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TextBoxMaxNorm.KeyPress, TextBoxMinNorn.KeyPress
         Dim keyChar As Char = e.KeyChar
         Dim DecimalSeparator As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
         If Char.IsDigit(keyChar) Or Char.IsPunctuation(keyChar) Then

@@ -422,7 +422,7 @@ Public Class MainForm
 	''' The check runs on every mouse move over the form (and over the menu below), not only at
 	''' startup.
 	''' </summary>
-	Private Sub MainForm_mouse(sender As Object, e As EventArgs) Handles MyBase.MouseMove
+	Private Sub MainForm_MouseMove(sender As Object, e As EventArgs) Handles MyBase.MouseMove
 
 		ChekKey()
 
@@ -1077,7 +1077,7 @@ Public Class MainForm
 
 	End Sub
 
-	Private Sub QuickShotToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolQuickShot.Click
+	Private Sub ToolQuickShot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolQuickShot.Click
 
 		If CheckFileProcess(TempWordName) = False Then
 			My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Hand)
@@ -1104,7 +1104,7 @@ Public Class MainForm
 
 	End Sub
 
-	Private Sub CancelToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolSetting.Click
+	Private Sub ToolSetting_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolSetting.Click
 
 		PlayAudioFormGo()
 
@@ -1251,7 +1251,7 @@ Public Class MainForm
 
 	End Sub
 
-	Private Sub ReportToPDFToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ReportWordToPDF.Click
+	Private Sub ReportWordToPDF_Click(sender As System.Object, e As System.EventArgs) Handles ReportWordToPDF.Click
 
 		ConvertWordToPDF.ShowDialog()
 
@@ -1408,7 +1408,7 @@ Public Class MainForm
 	''' Each press on the picture saves a copy of the current image before the next stroke
 	''' changes it.
 	''' </summary>
-	Private Sub PictureBoxClippers_Click_1(sender As Object, e As System.EventArgs) Handles PictureBoxClippers.MouseDown
+	Private Sub PictureBoxClippers_MouseDownKeepImage(sender As Object, e As System.EventArgs) Handles PictureBoxClippers.MouseDown
 
 		BeforeImage = New Bitmap(PictureBoxClippers.Image)
 		BeforeImageForRestore = New Bitmap(PictureBoxClippers.Image)
@@ -1505,14 +1505,14 @@ Public Class MainForm
 	End Sub
 
 
-	Private Sub MyToolMenu_ItemClicked(sender As Object, e As System.EventArgs) Handles MyToolMenu.MouseMove
+	Private Sub MyToolMenu_MouseMove(sender As Object, e As System.EventArgs) Handles MyToolMenu.MouseMove
 
 		ChekKey()
 
 	End Sub
 
 
-	Private Sub ExportEpikriseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportEpikriseMenuItem.Click
+	Private Sub ExportEpikriseMenuItem_Click(sender As Object, e As EventArgs) Handles ExportEpikriseMenuItem.Click
 
 		FormEpicrisis.TopMost = True
 
@@ -1590,7 +1590,7 @@ Public Class MainForm
 
 	End Sub
 
-	Private Sub HintergrundKonvertierenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FarbwechselTool.Click
+	Private Sub FarbwechselTool_Click(sender As Object, e As EventArgs) Handles FarbwechselTool.Click
 
 		Me.Refresh()
 

@@ -180,7 +180,7 @@ Public Class RegistrationCheck
         Next
     End Sub
 #End Region
-    Private Sub FormPatientSelection_close(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) _
+    Private Sub RegistrationCheck_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) _
        Handles Me.FormClosing
         ' The question is asked only while the flag is True. Answering Yes also clears the start
         ' page's flag, so it does not ask again.
@@ -227,7 +227,7 @@ Public Class RegistrationCheck
         Return getnames
     End Function
 
-    Private Sub FormPatientSelection_Load(ByVal sender As Object, ByVal e As EventArgs) _
+    Private Sub RegistrationCheck_Load(ByVal sender As Object, ByVal e As EventArgs) _
    Handles MyBase.Load
         ' Scales the base 8.25 pt font, for example to 10.3125 pt when FontCoeff is 1.25.
         Me.Font = New System.Drawing.Font(Me.Font.Name, 8.25 * MainForm.FontCoeff, System.Drawing.FontStyle.Regular)
@@ -300,7 +300,7 @@ Public Class RegistrationCheck
     ''' 38, 40 and 13 are the Up, Down and Enter key codes. KeyUp fires after the grid has moved its
     ''' current row, so the title shows the new row.
     ''' </summary>
-    Private Sub DataGridViewPacients_Enter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewPacients.KeyUp
+    Private Sub DataGridViewPacients_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewPacients.KeyUp
 
         If (e.KeyValue = 38) Or (e.KeyValue = 40) Or (e.KeyValue = 13) Then
             chekDGW()

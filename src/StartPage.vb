@@ -159,7 +159,7 @@ Public Class StartPage
         Cursor = Cursors.Hand
     End Sub
 
-    Private Sub ToolStripDropDownButton1_MouseEr(sender As Object, e As System.EventArgs) Handles ToolStripDropDownButton1.MouseLeave
+    Private Sub ToolStripDropDownButton1_MouseLeave(sender As Object, e As System.EventArgs) Handles ToolStripDropDownButton1.MouseLeave
         ToolStripDropDownButton1.BackColor = Color.Transparent
         Cursor = Cursors.Arrow
 

@@ -1,9 +1,9 @@
 Public Class StartSettingForTitle
     ''' <summary>
-    ''' This runs on FormClosed, not Load. It copies the stored title values into MainForm. A
-    ''' missing value reads as " ", and a missing key gives Nothing.
+    ''' Copies the stored title values into MainForm. A missing value reads as " ", and a missing
+    ''' key gives Nothing.
     ''' </summary>
-    Private Sub StartSettingForTitle_Load(sender As Object, e As System.EventArgs) Handles MyBase.FormClosed
+    Private Sub StartSettingForTitle_FormClosed(sender As Object, e As System.EventArgs) Handles MyBase.FormClosed
 
         MainForm.Message_Title_Name = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title_Name", " ")
 
@@ -39,7 +39,7 @@ Public Class StartSettingForTitle
         Me.Close()
     End Sub
 
-    Private Sub StartSettingForTitle_Load_1(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub StartSettingForTitle_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim theFonts = Me.Font
         Me.Font = New Drawing.Font(theFonts.Name, 8.25 * MainForm.FontCoeff, FontStyle.Regular)

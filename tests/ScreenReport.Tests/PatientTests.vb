@@ -174,9 +174,9 @@ Public Class PatientTests
         Dim rows = Grid(f, "DataGridViewEpicrise")
         Dim shown = rows.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Visible).Index
         rows.CurrentCell = rows.Rows(shown).Cells("Description")
-        CallOn(f, "DataGridViewEpicrise_CellContentClick", Nothing, New DataGridViewCellEventArgs(5, shown))
+        CallOn(f, "DataGridViewEpicrise_CellClick", Nothing, New DataGridViewCellEventArgs(5, shown))
         Assert.True(rows.Rows(shown).Cells("Description").Value)
-        CallOn(f, "DataGridViewEpicrise_CellContentClick", Nothing, New DataGridViewCellEventArgs(5, shown))
+        CallOn(f, "DataGridViewEpicrise_CellClick", Nothing, New DataGridViewCellEventArgs(5, shown))
         Assert.False(rows.Rows(shown).Cells("Description").Value)
         f.CheckBoxSelectAll.Checked = True
         Assert.All(rows.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.True(r.Cells("Description").Value))

@@ -118,7 +118,7 @@ Public Class ReportTests
     <Fact>
     Public Sub ReportHeldOrMissing_QuickShotWarnsAccessClosed()
         File.Delete(Main.TempWordName)
-        Dim texts = Answering(Sub() Click(Main, "QuickShotToolStripMenuItem1_Click"), DialogResult.OK)
+        Dim texts = Answering(Sub() Click(Main, "ToolQuickShot_Click"), DialogResult.OK)
         Assert.Equal({ScreenReport.My.Resources.MyStrings.AccesClose_MsgBox}, texts)
         Assert.False(Main.ExportImageToWord(New Bitmap(5, 5), " "))
     End Sub
