@@ -17,16 +17,16 @@ Partial Public Class FormEpicrisis
             ColorForBadly = My.Settings.BadColor
         End If
         ExportToReport(Function(DocWord)
-                           Dim calcc As Integer = 0
+                           Dim GroupsWritten As Integer = 0
                            For g = 0 To lenGrpMass
                                If FullGrpMass(g, 1) <> "23" And FullGrpMass(g, 1) <> "58" Then
                                    FlagErrorAdd = False
-                                   Serching_Table_Pacients_Universal(FullGrpMass(g, 0), FullGrpMass(g, 1), ActivePacient, ColorForGood, ColorForNeutral, ColorForBadly, TTFount, DocWord, Nothing, Nothing, Nothing, calcc)
-                                   ' calcc stays 0 until a group has written rows.
-                                   If FlagErrorAdd = False Then calcc += 1
+                                   Serching_Table_Pacients_Universal(FullGrpMass(g, 0), FullGrpMass(g, 1), ActivePacient, ColorForGood, ColorForNeutral, ColorForBadly, TTFount, DocWord, Nothing, Nothing, Nothing, GroupsWritten)
+                                   ' GroupsWritten stays 0 until a group has written rows.
+                                   If FlagErrorAdd = False Then GroupsWritten += 1
                                End If
                            Next
-                           Return calcc > 0
+                           Return GroupsWritten > 0
                        End Function)
     End Sub
 

@@ -145,8 +145,8 @@ M1:
         DataGridViewEpicrise.Columns.Add("Disperison", My.Resources.MyStrings.Koeffizient_Columns)
         DataGridViewEpicrise.Columns.Add("Description_Text", My.Resources.MyStrings.Description_Text_Columns)
         DataGridViewEpicrise.Columns.Add("Notes", My.Resources.MyStrings.Notes_Columns)
-        Dim TTF As New DataGridViewCheckBoxColumn
-        With TTF
+        Dim DescriptionColumn As New DataGridViewCheckBoxColumn
+        With DescriptionColumn
             .Name = "Description"
             .HeaderText = My.Resources.MyStrings.Description_Columns
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
@@ -155,7 +155,7 @@ M1:
             .CellTemplate.Style.BackColor = Color.LightBlue
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
         End With
-        DataGridViewEpicrise.Columns.Add(TTF)
+        DataGridViewEpicrise.Columns.Add(DescriptionColumn)
         DataGridViewEpicrise.Columns.Add("Date", My.Resources.MyStrings.DatumEpikrise_Columns)
         ' IDGROUP carries the group index from column 6 in a hidden column.
         DataGridViewEpicrise.Columns.Add("IDGROUP", "")
@@ -205,11 +205,11 @@ M1:
 
     Sub Chek_Table_pacient()
         DataGridViewPacients.ClearSelection()
-        ' The Exit For at i = iN stops each loop at the last row, which is iN - 1.
-        Dim [iN] As Integer = DataGridViewPacients.Rows.Count
+        ' The Exit For at i = RowsCount stops each loop at the last row, which is RowsCount - 1.
+        Dim RowsCount As Integer = DataGridViewPacients.Rows.Count
         Dim N = "NAME"
-        For i = 0 To [iN] Step 1
-            If i = [iN] Then
+        For i = 0 To RowsCount Step 1
+            If i = RowsCount Then
                 Exit For
             Else
                 If IsDBNull(DataGridViewPacients(N, i).Value) = False Then
@@ -218,8 +218,8 @@ M1:
             End If
         Next
         N = "FIRSTNAME"
-        For i = 0 To [iN] Step 1
-            If i = [iN] Then
+        For i = 0 To RowsCount Step 1
+            If i = RowsCount Then
                 Exit For
             Else
                 If IsDBNull(DataGridViewPacients(N, i).Value) = False Then
@@ -228,8 +228,8 @@ M1:
             End If
         Next
         N = "PATNAME"
-        For i = 0 To [iN] Step 1
-            If i = [iN] Then
+        For i = 0 To RowsCount Step 1
+            If i = RowsCount Then
                 Exit For
             Else
                 If IsDBNull(DataGridViewPacients(N, i).Value) = False Then
@@ -274,13 +274,11 @@ M1:
             ' Close does not leave this method, so ChekTabel at the end still runs.
             Me.Close()
         Else
-            Dim Fb_Exist
-            Fb_Exist = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" & Soft_Version & "\1.0\Path", "Base", Nothing) & "\base\baseuser.fdb"
+            Dim BaseUser
+            BaseUser = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" & Soft_Version & "\1.0\Path", "Base", Nothing) & "\base\baseuser.fdb"
 
 
-            Dim Temp_Forst_String As String
-            Temp_Forst_String = "SELECT IND, NAME, FIRSTNAME, PATNAME, BIRTHDATE FROM PACIENT"
-            If GetPacients(Fb_Exist, Temp_Forst_String, DataGridViewPacients) = False Then
+            If GetPacients(BaseUser, "SELECT IND, NAME, FIRSTNAME, PATNAME, BIRTHDATE FROM PACIENT", DataGridViewPacients) = False Then
                 MainForm.ibReg(1)
                 Me.Close()
             Else

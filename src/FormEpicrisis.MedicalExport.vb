@@ -5,7 +5,7 @@ Imports Microsoft.Office.Interop.Word
 Partial Public Class FormEpicrisis
     Inherits System.Windows.Forms.Form
 
-    Sub Serching_Table_Pacients_Universal(ByVal GrpName As String, ByVal GrpID As String, ByVal PacientName As String, ByVal ColorForGood As Microsoft.Office.Interop.Word.WdColor, ByVal ColorForNeutral As Microsoft.Office.Interop.Word.WdColor, ByVal ColorForBadly As Microsoft.Office.Interop.Word.WdColor, ByVal FontSize As Integer, ByVal DocWordIn As Microsoft.Office.Interop.Word.Document, ByVal xColorGood As PdfSharp.Drawing.XSolidBrush, ByVal xColorNeutral As PdfSharp.Drawing.XSolidBrush, ByVal xColorBad As PdfSharp.Drawing.XSolidBrush, ByVal calcc As Integer)
+    Sub Serching_Table_Pacients_Universal(ByVal GrpName As String, ByVal GrpID As String, ByVal PacientName As String, ByVal ColorForGood As Microsoft.Office.Interop.Word.WdColor, ByVal ColorForNeutral As Microsoft.Office.Interop.Word.WdColor, ByVal ColorForBadly As Microsoft.Office.Interop.Word.WdColor, ByVal FontSize As Integer, ByVal DocWordIn As Microsoft.Office.Interop.Word.Document, ByVal xColorGood As PdfSharp.Drawing.XSolidBrush, ByVal xColorNeutral As PdfSharp.Drawing.XSolidBrush, ByVal xColorBad As PdfSharp.Drawing.XSolidBrush, ByVal GroupsWritten As Integer)
         '##############################################################################
         '######ПРОЦЕДУРА ПОИСКА НУЖНОЙ ЕПИКРИЗЫ ИЗ ТАБЛИЦЫ В ДОКУМЕНТ######
         Dim i As Integer
@@ -50,7 +50,7 @@ Partial Public Class FormEpicrisis
                 If FlagSelected = True Then '###### ЕСЛИ ГРУППА ОБНАРУЖЕНА В ДАТУ И В ДИСПЕРИЗАЦИИ - ТО ВЫПОЛНЯЕМ ПЕРЕНОС ДАННЫХ В ЭПИКРИЗА ЕСЛИ НЕТ ТО НИЧЕГО(- скипаем)####
                     '############ ЕСЛИ ДАННЫЙ ПАЦИЕНТ НЕ НАЙДЕН В ТАБЛИЦЕ - ТО СОЗДАЕМ СТРОКУ(добавляем) В ВОРДЕ И ПРИВЯЗЫВАЕМ К НЕЙ А СТРОКЕ СЛЕДЮЩЕЕ
                     '########ПРОВЕРКА ЕСТЬ ЛИ ДАННЫЙ ПАЦИЕНТ В ТАБЛИЦЕ ВОРД
-                    If calcc = 0 Then
+                    If GroupsWritten = 0 Then
                         MyTableWord.Rows.Add()
                         MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, 1).Range.Text = ActivePacient
                         MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, 2).Range.Text = My.Resources.MyStrings.AuswahlDatum_InWord + ComboBoxDate.Text
@@ -73,7 +73,7 @@ Partial Public Class FormEpicrisis
                     MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, 1).Borders(WdBorderType.wdBorderLeft).Color = Microsoft.Office.Interop.Word.WdColor.wdColorWhite
                     ' The black bottom border under the date cell is drawn only on that first
                     ' group's pass.
-                    If calcc = 0 Then
+                    If GroupsWritten = 0 Then
                         MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, 2).Borders(WdBorderType.wdBorderBottom).Color = Microsoft.Office.Interop.Word.WdColor.wdColorBlack
                     End If
                     '############ ПЕРЕВЕЛИ ПОЗИЦИЮ СЛУШБЧИКА В НОВУЮ СТРОКУ - НА ПЕРВЫЙ СТОЛБИК
@@ -84,7 +84,7 @@ Partial Public Class FormEpicrisis
                     Catch ex As Exception
                     End Try
                 Else
-                    If calcc = 0 Then
+                    If GroupsWritten = 0 Then
                         ' The error flag is set only when the first group has no matching
                         ' findings. Later empty groups are skipped without a flag.
                         FlagErrorAdd = True     '#### УСТАНАВЛИВАЕМ ФЛАГ ЧТО НЕ НАШЛИ ЗАПИСЕЙ   ПРИ ЭТОМ СОХЛАДЯ ГРУППУ-(скипаем)####
@@ -96,20 +96,20 @@ Partial Public Class FormEpicrisis
 
                 For p = 0 To backStart - 1
                     If DataGridViewEpicrise.Rows(p).Visible = True Then
-                        Dim COlor As Microsoft.Office.Interop.Word.WdColor
-                        COlor = Microsoft.Office.Interop.Word.WdColor.wdColorAutomatic
+                        Dim RowColor As Microsoft.Office.Interop.Word.WdColor
+                        RowColor = Microsoft.Office.Interop.Word.WdColor.wdColorAutomatic
 
                         ' Three colour bands. Below DGood is good, from DGood up to but not
                         ' including DNorm is neutral, and DNorm or above is bad. With DGood 20 and
                         ' DNorm 40, values 15, 20 and 40 become good, neutral and bad.
                         If DataGridViewEpicrise("Disperison", p).Value < DGood Then
-                            COlor = ColorForGood
+                            RowColor = ColorForGood
                         End If
                         If DataGridViewEpicrise("Disperison", p).Value >= DGood And DataGridViewEpicrise("Disperison", p).Value < DNorm Then
-                            COlor = ColorForNeutral
+                            RowColor = ColorForNeutral
                         End If
                         If DataGridViewEpicrise("Disperison", p).Value >= DNorm Then
-                            COlor = ColorForBadly
+                            RowColor = ColorForBadly
                         End If
 
                         ' Findings fill two columns per Word row, so a new row is added only when
@@ -136,7 +136,7 @@ Partial Public Class FormEpicrisis
                         End If
                         Labelinfo.Text = My.Resources.MyStrings.TransferData_Text + ProgressBarWork.Value.ToString + "/" + ProgressBarWork.Maximum.ToString
                         LabelName.Text = DataGridViewEpicrise("Disperison", p).Value & "  -   " & DataGridViewEpicrise("Name", p).Value
-                        MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, Stolbec).Range.Font.Color = COlor
+                        MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, Stolbec).Range.Font.Color = RowColor
                         MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, Stolbec).Borders(WdBorderType.wdBorderTop).Visible = True
                         MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, Stolbec).Borders(WdBorderType.wdBorderBottom).Visible = True
                         MyTableWord.Cell(MyTableWord.Range.Cells.Count - 1, Stolbec).Borders(WdBorderType.wdBorderRight).Visible = True
@@ -181,23 +181,22 @@ Partial Public Class FormEpicrisis
         Next
     End Sub
     Sub TakeAlredySelectedPacient(ByVal IND, ByVal DATA)
-        Dim BSADQ As Object = DATA
-        ActivePacient = BSADQ
+        ActivePacient = DATA
         ' If the Soft registry value or its whole key is absent, "NO" skips loading, but
         ' ActivePacient has already been replaced by DATA.
         Soft_Version = If(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Soft", "NO"), "NO")
         If Soft_Version <> "NO" Then
-            Dim BASEPAC As Object
-            Dim BASET As Object
+            Dim BaseUser As Object
+            Dim BaseTune As Object
             ' Both database files are looked for under the same Base folder, one for patients and
             ' one for settings.
-            BASEPAC = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\baseuser.fdb"
-            BASET = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\Basetune.fdb"
+            BaseUser = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\baseuser.fdb"
+            BaseTune = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\Basetune.fdb"
             ' Columns are cleared as well as rows, so GetEpicris rebuilds the grid layout on every
             ' load.
             DataGridViewEpicrise.Rows.Clear()
             DataGridViewEpicrise.Columns.Clear()
-            GetEpicris(BASEPAC, BASET, IND)
+            GetEpicris(BaseUser, BaseTune, IND)
             ChekTabel(100, Nothing, 0, True)
         End If
     End Sub
@@ -205,18 +204,18 @@ Partial Public Class FormEpicrisis
     Private Sub TimerStartLoadEpicris_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerStartLoadEpicris.Tick
 
         Dim selrowindex As Integer = DataGridViewPacients.CurrentRow.Index
-        Dim BSADQ As Object = DataGridViewPacients("IND", selrowindex).Value
+        Dim PacientIND As Object = DataGridViewPacients("IND", selrowindex).Value
         ' This text, made of name, first name and birth date, is what appears in the first column
         ' of the patient row in Word.
         ActivePacient = DataGridViewPacients("NAME", selrowindex).Value & " " & DataGridViewPacients("FIRSTNAME", selrowindex).Value & " - " & DataGridViewPacients("BIRTHDATE", selrowindex).Value
-        Dim BASEPAC As Object
-        Dim BASET As Object
-        BASEPAC = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\baseuser.fdb"
-        BASET = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\Basetune.fdb"
+        Dim BaseUser As Object
+        Dim BaseTune As Object
+        BaseUser = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\baseuser.fdb"
+        BaseTune = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" + Soft_Version + "\1.0\Path", "Base", Nothing) & "\base\Basetune.fdb"
         'Получили путь к таблице--- передаем его и код пациента Получаем таблицу после чего фильтруем её
         DataGridViewEpicrise.Rows.Clear()
         DataGridViewEpicrise.Columns.Clear()
-        GetEpicris(BASEPAC, BASET, BSADQ)
+        GetEpicris(BaseUser, BaseTune, PacientIND)
         ChekTabel(LabelDisp.Text, ComboBoxDate.Text, 0, True)
         LoadPanel.Visible = False
         DataGridViewPacients.Enabled = True

@@ -18,12 +18,11 @@ Partial Public Class FormEpicrisis
             Next
 
         Else
-            ' These are grid column positions. The string literals convert to Integer, so the
-            ' search reads columns 1 to 4.
-            Dim Surname As Integer = "1"
-            Dim PID As Integer = "2"
-            Dim GR As Integer = "3"
-            Dim Namepac As Integer = "4"
+            ' These are grid column positions: the search reads columns 1 to 4.
+            Dim ColumnName As Integer = 1
+            Dim ColumnFirstName As Integer = 2
+            Dim ColumnPatName As Integer = 3
+            Dim ColumnBirthDate As Integer = 4
 
 
             Dim searchs As String = TextBoxSearh.Text
@@ -56,62 +55,57 @@ Partial Public Class FormEpicrisis
 
                 For k = 0 To count_Rows - 1
 
-                    Dim FirstName As String
+                    Dim NameText As String
 
-                    If IsDBNull(DataGridViewPacients.Item(Surname, k).Value) Then
-                        FirstName = ""
+                    If IsDBNull(DataGridViewPacients.Item(ColumnName, k).Value) Then
+                        NameText = ""
                     Else
                         ' Non-string cells such as dates are converted to text here, and the
                         ' search matches that converted text.
-                        FirstName = DataGridViewPacients.Item(Surname, k).Value
+                        NameText = DataGridViewPacients.Item(ColumnName, k).Value
                     End If
 
-                    Dim PatienteId As String
-                    If IsDBNull(DataGridViewPacients.Item(PID, k).Value) Then
-                        PatienteId = ""
+                    Dim FirstNameText As String
+                    If IsDBNull(DataGridViewPacients.Item(ColumnFirstName, k).Value) Then
+                        FirstNameText = ""
                     Else
-                        PatienteId = DataGridViewPacients.Item(PID, k).Value
+                        FirstNameText = DataGridViewPacients.Item(ColumnFirstName, k).Value
                     End If
-                    Dim birthday As String
-                    If IsDBNull(DataGridViewPacients.Item(GR, k).Value) Then
-                        birthday = ""
+                    Dim PatNameText As String
+                    If IsDBNull(DataGridViewPacients.Item(ColumnPatName, k).Value) Then
+                        PatNameText = ""
                     Else
-                        birthday = DataGridViewPacients.Item(GR, k).Value
-                    End If
-
-                    Dim SecondName As String
-                    If IsDBNull(DataGridViewPacients.Item(Namepac, k).Value) Then
-                        SecondName = ""
-                    Else
-                        SecondName = DataGridViewPacients.Item(Namepac, k).Value
+                        PatNameText = DataGridViewPacients.Item(ColumnPatName, k).Value
                     End If
 
-                    Dim Searchstring As String
-                    Searchstring = searchs
+                    Dim BirthDateText As String
+                    If IsDBNull(DataGridViewPacients.Item(ColumnBirthDate, k).Value) Then
+                        BirthDateText = ""
+                    Else
+                        BirthDateText = DataGridViewPacients.Item(ColumnBirthDate, k).Value
+                    End If
 
 
                     ' IndexOf on both lower-cased strings gives 0 for a prefix match and -1 for no
                     ' match. Searching "mü" in "Müller" gives 0 and shows the row in both modes,
                     ' while "ll" gives 2 and shows it only when CheckBoxSerch is unchecked.
-                    Dim Surname1 As Integer = FirstName.ToLower().IndexOf(Searchstring.ToLower())
-                    Dim Id1 As Integer = PatienteId.ToLower().IndexOf(Searchstring.ToLower())
-                    Dim birthday1 As Integer = birthday.ToLower().IndexOf(Searchstring.ToLower())
-                    Dim namepac1 As Integer = SecondName.ToLower().IndexOf(Searchstring.ToLower())
+                    Dim NameFound As Integer = NameText.ToLower().IndexOf(searchs.ToLower())
+                    Dim FirstNameFound As Integer = FirstNameText.ToLower().IndexOf(searchs.ToLower())
+                    Dim PatNameFound As Integer = PatNameText.ToLower().IndexOf(searchs.ToLower())
+                    Dim BirthDateFound As Integer = BirthDateText.ToLower().IndexOf(searchs.ToLower())
 
                     ' CheckBoxSerch checked means the text must start one of the four columns.
                     ' Unchecked means it may appear anywhere in them.
                     If CheckBoxSerch.Checked = True Then
-                        If Surname1 = 0 Or Id1 = 0 Or birthday1 = 0 Or namepac1 = 0 Then
+                        If NameFound = 0 Or FirstNameFound = 0 Or PatNameFound = 0 Or BirthDateFound = 0 Then
                             DataGridViewPacients.Rows(k).Visible = True
-                            Dim gren = TextBoxSearh.Text
                         Else
                             DataGridViewPacients.Rows(k).Visible = False
                         End If
                     Else
 
-                        If Surname1 <> -1 Or Id1 <> -1 Or birthday1 <> -1 Or namepac1 <> -1 Then
+                        If NameFound <> -1 Or FirstNameFound <> -1 Or PatNameFound <> -1 Or BirthDateFound <> -1 Then
                             DataGridViewPacients.Rows(k).Visible = True
-                            Dim gren = TextBoxSearh.Text
                         Else
                             DataGridViewPacients.Rows(k).Visible = False
 
@@ -183,10 +177,10 @@ Partial Public Class FormEpicrisis
 
         Else
             ' This search reads epicrisis grid columns 0, 1, 2 and 6.
-            Dim EMPFAENER As Integer = "0"
-            Dim FDATE As Integer = "1"
-            Dim FTYPE As Integer = "2"
-            Dim FENDDATE As Integer = "6"
+            Dim ColumnGroup As Integer = 0
+            Dim ColumnName As Integer = 1
+            Dim ColumnDisperison As Integer = 2
+            Dim ColumnDate As Integer = 6
 
 
             Dim searchs As String = TextBoxSearh1.Text
@@ -210,50 +204,46 @@ Partial Public Class FormEpicrisis
                 For k = 0 To count_Rows - 1
 
 
-                    Dim FirstName As String
+                    Dim GroupText As String
 
-                    If IsDBNull(DataGridViewEpicrise.Item(EMPFAENER, k).Value) Then
-                        FirstName = ""
+                    If IsDBNull(DataGridViewEpicrise.Item(ColumnGroup, k).Value) Then
+                        GroupText = ""
                     Else
-                        FirstName = DataGridViewEpicrise.Item(EMPFAENER, k).Value
+                        GroupText = DataGridViewEpicrise.Item(ColumnGroup, k).Value
                     End If
 
-                    Dim PatienteId As String
-                    If IsDBNull(DataGridViewEpicrise.Item(FDATE, k).Value) Then
-                        PatienteId = ""
+                    Dim NameText As String
+                    If IsDBNull(DataGridViewEpicrise.Item(ColumnName, k).Value) Then
+                        NameText = ""
                     Else
-                        PatienteId = DataGridViewEpicrise.Item(FDATE, k).Value
+                        NameText = DataGridViewEpicrise.Item(ColumnName, k).Value
                     End If
-                    Dim birthday As String
-                    If IsDBNull(DataGridViewEpicrise.Item(FTYPE, k).Value) Then
-                        birthday = ""
+                    Dim DisperisonText As String
+                    If IsDBNull(DataGridViewEpicrise.Item(ColumnDisperison, k).Value) Then
+                        DisperisonText = ""
                     Else
-                        birthday = DataGridViewEpicrise.Item(FTYPE, k).Value
-                    End If
-
-                    Dim SecondName As String
-                    If IsDBNull(DataGridViewEpicrise.Item(FENDDATE, k).Value) Then
-                        SecondName = ""
-                    Else
-                        SecondName = DataGridViewEpicrise.Item(FENDDATE, k).Value
+                        DisperisonText = DataGridViewEpicrise.Item(ColumnDisperison, k).Value
                     End If
 
-                    Dim Searchstring As String
-                    Searchstring = searchs
+                    Dim DateText As String
+                    If IsDBNull(DataGridViewEpicrise.Item(ColumnDate, k).Value) Then
+                        DateText = ""
+                    Else
+                        DateText = DataGridViewEpicrise.Item(ColumnDate, k).Value
+                    End If
 
 
-                    Dim Surname1 As Integer = FirstName.ToLower().IndexOf(Searchstring.ToLower())
-                    Dim Id1 As Integer = PatienteId.ToLower().IndexOf(Searchstring.ToLower())
-                    Dim birthday1 As Integer = birthday.ToLower().IndexOf(Searchstring.ToLower())
-                    Dim namepac1 As Integer = SecondName.ToLower().IndexOf(Searchstring.ToLower())
+                    Dim GroupFound As Integer = GroupText.ToLower().IndexOf(searchs.ToLower())
+                    Dim NameFound As Integer = NameText.ToLower().IndexOf(searchs.ToLower())
+                    Dim DisperisonFound As Integer = DisperisonText.ToLower().IndexOf(searchs.ToLower())
+                    Dim DateFound As Integer = DateText.ToLower().IndexOf(searchs.ToLower())
 
                     ' This uses the same prefix or substring rule as the patient search. A
                     ' matching row is still shown only if its Date is among the checked dates.
                     If CheckBoxSerch.Checked = True Then
-                        If Surname1 = 0 Or Id1 = 0 Or birthday1 = 0 Or namepac1 = 0 Then
+                        If GroupFound = 0 Or NameFound = 0 Or DisperisonFound = 0 Or DateFound = 0 Then
                             If DateListChek(DataGridViewEpicrise.Item("Date", k).Value) = True Then
                                 DataGridViewEpicrise.Rows(k).Visible = True
-                                Dim gren = TextBoxSearh.Text
                             Else
                                 DataGridViewEpicrise.Rows(k).Visible = False
                             End If
@@ -262,10 +252,9 @@ Partial Public Class FormEpicrisis
                         End If
                     Else
 
-                        If Surname1 <> -1 Or Id1 <> -1 Or birthday1 <> -1 Or namepac1 <> -1 Then
+                        If GroupFound <> -1 Or NameFound <> -1 Or DisperisonFound <> -1 Or DateFound <> -1 Then
                             If DateListChek(DataGridViewEpicrise.Item("Date", k).Value) = True Then
                                 DataGridViewEpicrise.Rows(k).Visible = True
-                                Dim gren = TextBoxSearh.Text
                             Else
                                 DataGridViewEpicrise.Rows(k).Visible = False
                             End If

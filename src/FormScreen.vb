@@ -9,7 +9,7 @@ Public Class FormScreen
     Private Sub PictureBoxClippers_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxClippers.MouseMove
         If MainForm.Flag_SchereTool = True Then
             ' Made once and kept, not anew on every move.
-            Static Standdocumente As Icon = My.Resources.CUT_PNG, Schere As New Cursor(Standdocumente.Handle)
+            Static SchereIcon As Icon = My.Resources.CUT_PNG, Schere As New Cursor(SchereIcon.Handle)
             Me.Cursor = Schere
         End If
 

@@ -4,15 +4,15 @@ Imports System.Net
 Public Class FormSetting
 
     Public Function ChekinstallSoft()
-        Dim RetutnValue As String = "NO"
-        Dim TryEx As String = ""
-        TryEx = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\Indagatr\1.0\Path", "Meta Run String", "")
-        If My.Computer.FileSystem.FileExists(TryEx) Then RetutnValue = "Indagator"
-        TryEx = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\Mediator\1.0\Path", "Meta Run String", "")
-        If My.Computer.FileSystem.FileExists(TryEx) Then RetutnValue = "Mediator"
-        TryEx = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\PathFinder\1.0\Path", "Meta Run String", "")
-        If My.Computer.FileSystem.FileExists(TryEx) Then RetutnValue = "Pathfinder"
-        Return RetutnValue
+        Dim ReturnValue As String = "NO"
+        Dim MetaRunString As String = ""
+        MetaRunString = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\Indagatr\1.0\Path", "Meta Run String", "")
+        If My.Computer.FileSystem.FileExists(MetaRunString) Then ReturnValue = "Indagator"
+        MetaRunString = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\Mediator\1.0\Path", "Meta Run String", "")
+        If My.Computer.FileSystem.FileExists(MetaRunString) Then ReturnValue = "Mediator"
+        MetaRunString = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\PathFinder\1.0\Path", "Meta Run String", "")
+        If My.Computer.FileSystem.FileExists(MetaRunString) Then ReturnValue = "Pathfinder"
+        Return ReturnValue
     End Function
 
     Public Sub SaveSetting()
@@ -150,18 +150,18 @@ Public Class FormSetting
     End Sub
 
     Public Function GetInstalProgramms(ByVal SoftTyp)
-        Dim RetrunValue
-        Dim Test = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" & SoftTyp & "\1.0\Path", "Meta Run String", Nothing)
-        If Test <> Nothing Then
-            If File.Exists(Test) Then
-                RetrunValue = True
+        Dim ReturnValue
+        Dim MetaRunString = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\" & SoftTyp & "\1.0\Path", "Meta Run String", Nothing)
+        If MetaRunString <> Nothing Then
+            If File.Exists(MetaRunString) Then
+                ReturnValue = True
             Else
-                RetrunValue = False
+                ReturnValue = False
             End If
         Else
-            RetrunValue = False
+            ReturnValue = False
         End If
-        Return RetrunValue
+        Return ReturnValue
     End Function
 
     Public Sub GetListInstallProgramms()
@@ -218,9 +218,9 @@ Public Class FormSetting
         CurFont = Me.Font
         Me.Font = New Font(CurFont.Name, 8.25 * MainForm.FontCoeff, FontStyle.Regular)
         Me.SetDesktopLocation((My.Computer.Screen.Bounds.Width / 2) - (Me.Width / 2), (My.Computer.Screen.Bounds.Height / 2) - (Me.Height / 2))
-        TextBoxSize.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", CStr(100)) & "%"
+        TextBoxSize.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", "100") & "%"
 
-        TrackBarSize.Value = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", CStr(100))
+        TrackBarSize.Value = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", "100")
 
         ButtonDeletePraxisLogo.Parent = PictureBoxPraxisLogo
         ButtonDeletePraxisLogo.BackColor = Color.Transparent
@@ -672,9 +672,9 @@ Public Class FormSetting
     End Sub
 
     Public Sub SetLabelSizeIndex()
-        TextBoxSize.Text = CInt(TrackBarSize.Value) & "%"
+        TextBoxSize.Text = TrackBarSize.Value & "%"
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", TrackBarSize.Value)
-        MainForm.FontCoeff = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", CStr(100)) / 100
+        MainForm.FontCoeff = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", "100") / 100
     End Sub
 
     Public Sub SetSize()
@@ -692,8 +692,8 @@ Public Class FormSetting
             Select Case Sw
                 Case Windows.Forms.DialogResult.OK
                     TextBoxSize.Text = "100%"
-                    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", CStr(100))
-                    MainForm.FontCoeff = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", CStr(100)) / 100
+                    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", "100")
+                    MainForm.FontCoeff = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Size", "100") / 100
                     Me.Font = New Font(CurFont.Name, 8.25 * 1, FontStyle.Regular)
                     Me.SetDesktopLocation((My.Computer.Screen.Bounds.Width / 2) - (Me.Width / 2), (My.Computer.Screen.Bounds.Height / 2) - (Me.Height / 2))
                     MainForm.Font = New Font(CurFont.Name, 8.25 * 1, FontStyle.Regular)

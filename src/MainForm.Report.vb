@@ -135,20 +135,20 @@ Partial Public Class MainForm
 		If BlueRectangleTool.Checked Then
 			gr.DrawRectangle(DarkBluePen, PointX - 1, PointY - 1, e.X + 2 - PointX, e.Y + 2 - PointY)
 		ElseIf RedRectangleTool.Checked Then
-			gr.DrawRectangle(redBrushes, PointX, PointY, e.X - PointX, e.Y - PointY)
+			gr.DrawRectangle(RedPen, PointX, PointY, e.X - PointX, e.Y - PointY)
 		ElseIf BlueCircleTool.Checked Then
 			gr.DrawEllipse(DarkBluePen, PointX - 1, PointY - 1, e.X + 2 - PointX, e.Y + 2 - PointY)
 		ElseIf RedCirkleTool.Checked Then
-			gr.DrawEllipse(redBrushes, PointX, PointY, e.X - PointX, e.Y - PointY)
+			gr.DrawEllipse(RedPen, PointX, PointY, e.X - PointX, e.Y - PointY)
 		ElseIf ArrowToolStripMenuItem.Checked Then
-			gr.DrawLine(redBrushes, PointX, PointY, e.X, e.Y)
+			gr.DrawLine(RedPen, PointX, PointY, e.X, e.Y)
 		ElseIf GelbStiftToolStripMenuItem.Checked Then
 			' The marker's whole stroke; after it a new stroke begins.
 			Dim Points(curveCollectionXY.Count - 1) As Point
 			For i = 1 To curveCollectionXY.Count
 				Points(i - 1) = curveCollectionXY(i)
 			Next
-			If Points.Length > 1 Then gr.DrawCurve(YellouBrushes, Points)
+			If Points.Length > 1 Then gr.DrawCurve(YellowPen, Points)
 			OldX = -1
 			OldY = -1
 			curveCollectionXY.Clear()

@@ -15,10 +15,10 @@ Public Class MainForm
 
 	Public curveCollection As Collection = New Collection
 
-	Public blueBrushes As Pen = New Pen(Color.FromArgb(255, 0, 0, 255), 2)
-	Public redBrushes As Pen = New Pen(Color.FromArgb(200, 255, 0, 0), 5)
-	Public greenBrushes As Pen = New Pen(Color.FromArgb(130, 0, 128, 0), 15)
-	Public GelbBrushes As Pen = New Pen(Color.FromArgb(100, 255, 255, 0), 20)
+	Public BluePen As Pen = New Pen(Color.FromArgb(255, 0, 0, 255), 2)
+	Public RedPen As Pen = New Pen(Color.FromArgb(200, 255, 0, 0), 5)
+	Public GreenPen As Pen = New Pen(Color.FromArgb(130, 0, 128, 0), 15)
+	Public GelbPen As Pen = New Pen(Color.FromArgb(100, 255, 255, 0), 20)
 	Public BeforeImage, BeforeImageForRestore As Bitmap, point1, point2, StartPoint
 
 	Public Dir_To_Export_Images As String = "EXPORT", Flag_PicturesEditMode = False, Flag_StandartSizeMode = False, Flag_SchereTool = False
@@ -534,8 +534,6 @@ Public Class MainForm
 
 		MyToolMenu.Location = New Point(0, 0)
 
-		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MainForm))
-
 		' A missing WorkModus value marks a first run, so settings are requested before any
 		' report is created.
 		If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "WorkModus", Nothing) = Nothing Then
@@ -788,7 +786,7 @@ Public Class MainForm
 
 				' рисуем квадрат
 				Using g = PictureBoxClippers.CreateGraphics
-					g.DrawRectangle(redBrushes, PointX, PointY, e.X - PointX, e.Y - PointY)
+					g.DrawRectangle(RedPen, PointX, PointY, e.X - PointX, e.Y - PointY)
 				End Using
 
 				eX = e.X
@@ -836,7 +834,7 @@ Public Class MainForm
 
 				' рисуем овал
 				Using g = PictureBoxClippers.CreateGraphics
-					g.DrawEllipse(redBrushes, PointX, PointY, e.X - PointX, e.Y - PointY)
+					g.DrawEllipse(RedPen, PointX, PointY, e.X - PointX, e.Y - PointY)
 				End Using
 
 				eX = e.X
@@ -856,7 +854,7 @@ Public Class MainForm
 				PictureBoxClippers.Refresh()
 
 				Using g = PictureBoxClippers.CreateGraphics
-					g.DrawLine(redBrushes, PointX, PointY, e.X, e.Y)
+					g.DrawLine(RedPen, PointX, PointY, e.X, e.Y)
 				End Using
 
 				eX = e.X
@@ -894,7 +892,7 @@ Public Class MainForm
 				' Each move adds only the segment since the last point, and there is no
 				' Refresh here, so the marker strokes stay on screen as they build up.
 				Using g = PictureBoxClippers.CreateGraphics
-					g.DrawCurve(YellouBrushes, Points)
+					g.DrawCurve(YellowPen, Points)
 				End Using
 
 				Exit Sub
@@ -1115,7 +1113,7 @@ Public Class MainForm
 
 	End Sub
 
-	Public OldX = -1, OldY = -1, curveCollectionXY As Collection = New Collection, YellouBrushes As Pen = New Pen(Color.FromArgb(100, 255, 255, 0), 20)
+	Public OldX = -1, OldY = -1, curveCollectionXY As Collection = New Collection, YellowPen As Pen = New Pen(Color.FromArgb(100, 255, 255, 0), 20)
 
 	Private Sub PictureBoxClippers_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxClippers.MouseLeave
 
@@ -1133,8 +1131,6 @@ Public Class MainForm
 	Public Function Chek_String(ByVal String_For_Chek) As String
 
 		Try
-
-			Dim t = Len(String_For_Chek)
 
 			' Replacements run innermost first, one listed character each. Characters not in
 			' the list pass through unchanged, and any exception gives an empty string.
@@ -1162,9 +1158,7 @@ Public Class MainForm
 		ElseIf result = DialogResult.Yes Then
 			' User pressed Yes button.
 
-			Dim x = OlpenSaveDialog()
-
-			If x = "False" Then
+			If OlpenSaveDialog() = "False" Then
 				Return False
 			Else
 				Return True

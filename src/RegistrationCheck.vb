@@ -16,14 +16,13 @@ Public Class RegistrationCheck
     ''' it. For example, "an" matches "Ivanov" only when the box is unticked.
     ''' </summary>
     Public Sub Serching_Table_Pacients()
-        Dim Pacients_GETRECORD_ROW As Integer
+        Dim ColumnName As Integer
         Dim PacientIndex As Integer
         Dim Text_To_Find As String
-        Dim Count_Of_Column As Integer
-        Dim leng As Integer
+        Dim ColumnFirstName As Integer
         Dim FindedText As String
-        Dim A1 As Integer
-        Dim A2 As Integer
+        Dim ColumnPatName As Integer
+        Dim ColumnBirthDate As Integer
         ' Every search runs over all patients; the rows that don't match are left out through the
         ' table's view, which filters the bound grid.
         DirectCast(Me.DataGridViewPacients.DataSource, DataTable).DefaultView.RowFilter = ""
@@ -34,54 +33,52 @@ Public Class RegistrationCheck
             Next PacientIndex
             Exit Sub
         End If
-        Pacients_GETRECORD_ROW = 1
-        Count_Of_Column = 2
-        A1 = 3
-        A2 = 4
+        ColumnName = 1
+        ColumnFirstName = 2
+        ColumnPatName = 3
+        ColumnBirthDate = 4
         Text_To_Find = Me.TextBoxSearh.Text
-        Dim CountOfPacientVisible = Me.DataGridViewPacients.Rows.Count
+        Dim CountOfPacients = Me.DataGridViewPacients.Rows.Count
 
 
-        leng = Len(Text_To_Find)
         With DirectCast(Me.DataGridViewPacients.DataSource, DataTable)
             Dim Hidden_IND As New List(Of String)
             If Not (Text_To_Find = Nothing) Then
 
                 Me.DataGridViewPacients.Visible = True
 
-                For RowIndex = 0 To CountOfPacientVisible - 1 Step +1
+                For RowIndex = 0 To CountOfPacients - 1 Step +1
 
                     ' A DBNull cell becomes "", so it never matches non-empty search text.
-                    If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(Pacients_GETRECORD_ROW, RowIndex).Value) Then
+                    If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ColumnName, RowIndex).Value) Then
                         ' BIRTHDATE and other non-string values are converted to their display
                         ' string before they are compared.
-                        FindedText = Me.DataGridViewPacients(Pacients_GETRECORD_ROW, RowIndex).Value
+                        FindedText = Me.DataGridViewPacients(ColumnName, RowIndex).Value
                     Else
                         FindedText = ""
                     End If
                     Dim FindedTextCol2 As String
-                    If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(Count_Of_Column, RowIndex).Value) Then
-                        FindedTextCol2 = Me.DataGridViewPacients(Count_Of_Column, RowIndex).Value
+                    If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ColumnFirstName, RowIndex).Value) Then
+                        FindedTextCol2 = Me.DataGridViewPacients(ColumnFirstName, RowIndex).Value
                     Else
                         FindedTextCol2 = ""
                     End If
                     Dim FindedTextCol3 As String
-                    If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(A1, RowIndex).Value) Then
-                        FindedTextCol3 = Me.DataGridViewPacients(A1, RowIndex).Value
+                    If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ColumnPatName, RowIndex).Value) Then
+                        FindedTextCol3 = Me.DataGridViewPacients(ColumnPatName, RowIndex).Value
                     Else
                         FindedTextCol3 = ""
                     End If
                     Dim FindedTextCol4 As String
-                    If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(A2, RowIndex).Value) Then
-                        FindedTextCol4 = Me.DataGridViewPacients(A2, RowIndex).Value
+                    If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ColumnBirthDate, RowIndex).Value) Then
+                        FindedTextCol4 = Me.DataGridViewPacients(ColumnBirthDate, RowIndex).Value
                     Else
                         FindedTextCol4 = ""
                     End If
-                    Dim Text_Sub As String = Text_To_Find
-                    Dim FindIndexCol1 As Integer = FindedText.ToLower.IndexOf(Text_Sub.ToLower)
-                    Dim FindIndexCol2 As Integer = FindedTextCol2.ToLower.IndexOf(Text_Sub.ToLower)
-                    Dim FindIndexCol3 As Integer = FindedTextCol3.ToLower.IndexOf(Text_Sub.ToLower)
-                    Dim FindIndexCol4 As Integer = FindedTextCol4.ToLower.IndexOf(Text_Sub.ToLower)
+                    Dim FindIndexCol1 As Integer = FindedText.ToLower.IndexOf(Text_To_Find.ToLower)
+                    Dim FindIndexCol2 As Integer = FindedTextCol2.ToLower.IndexOf(Text_To_Find.ToLower)
+                    Dim FindIndexCol3 As Integer = FindedTextCol3.ToLower.IndexOf(Text_To_Find.ToLower)
+                    Dim FindIndexCol4 As Integer = FindedTextCol4.ToLower.IndexOf(Text_To_Find.ToLower)
 
                     If Me.CheckBoxSerch.Checked = True Then
                         If FindIndexCol1 = 0 Or FindIndexCol2 = 0 Or FindIndexCol3 = 0 Or FindIndexCol4 = 0 Then
@@ -152,30 +149,30 @@ Public Class RegistrationCheck
     ''' </summary>
     Public Sub Chek_Table_pacient()
         DataGridViewPacients.ClearSelection()
-        Dim ROW As Integer = Me.DataGridViewPacients.Rows.Count
-        Dim ClokumnsName As String = "NAME"
-        ' The loop goes up to ROW but leaves at ROW, so it visits rows 0 to ROW-1, and none on an
-        ' empty grid.
-        For RowIndex = 0 To ROW Step +1
-            If RowIndex = ROW Then Exit For
-            If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ClokumnsName, RowIndex).Value) Then
-                Me.DataGridViewPacients(ClokumnsName, RowIndex).Value = MainForm.Chek_String(Me.DataGridViewPacients(ClokumnsName, RowIndex).Value)
+        Dim RowsCount As Integer = Me.DataGridViewPacients.Rows.Count
+        Dim ColumnName As String = "NAME"
+        ' The loop goes up to RowsCount but leaves at RowsCount, so it visits rows 0 to
+        ' RowsCount-1, and none on an empty grid.
+        For RowIndex = 0 To RowsCount Step +1
+            If RowIndex = RowsCount Then Exit For
+            If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ColumnName, RowIndex).Value) Then
+                Me.DataGridViewPacients(ColumnName, RowIndex).Value = MainForm.Chek_String(Me.DataGridViewPacients(ColumnName, RowIndex).Value)
             End If
         Next
 
-        ClokumnsName = "FIRSTNAME"
-        For RowIndex = 0 To ROW Step +1
-            If RowIndex = ROW Then Exit For
-            If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ClokumnsName, RowIndex).Value) Then
-                Me.DataGridViewPacients(ClokumnsName, RowIndex).Value = MainForm.Chek_String(Me.DataGridViewPacients(ClokumnsName, RowIndex).Value)
+        ColumnName = "FIRSTNAME"
+        For RowIndex = 0 To RowsCount Step +1
+            If RowIndex = RowsCount Then Exit For
+            If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ColumnName, RowIndex).Value) Then
+                Me.DataGridViewPacients(ColumnName, RowIndex).Value = MainForm.Chek_String(Me.DataGridViewPacients(ColumnName, RowIndex).Value)
             End If
         Next
 
-        ClokumnsName = "PATNAME"
-        For RowIndex = 0 To ROW Step +1
-            If RowIndex = ROW Then Exit For
-            If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ClokumnsName, RowIndex).Value) Then
-                Me.DataGridViewPacients(ClokumnsName, RowIndex).Value = MainForm.Chek_String(Me.DataGridViewPacients(ClokumnsName, RowIndex).Value)
+        ColumnName = "PATNAME"
+        For RowIndex = 0 To RowsCount Step +1
+            If RowIndex = RowsCount Then Exit For
+            If Not Microsoft.VisualBasic.IsDBNull(Me.DataGridViewPacients(ColumnName, RowIndex).Value) Then
+                Me.DataGridViewPacients(ColumnName, RowIndex).Value = MainForm.Chek_String(Me.DataGridViewPacients(ColumnName, RowIndex).Value)
             End If
         Next
     End Sub
@@ -297,12 +294,11 @@ Public Class RegistrationCheck
 
     End Sub
     ''' <summary>
-    ''' 38, 40 and 13 are the Up, Down and Enter key codes. KeyUp fires after the grid has moved its
-    ''' current row, so the title shows the new row.
+    ''' KeyUp fires after the grid has moved its current row, so the title shows the new row.
     ''' </summary>
     Private Sub DataGridViewPacients_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewPacients.KeyUp
 
-        If (e.KeyValue = 38) Or (e.KeyValue = 40) Or (e.KeyValue = 13) Then
+        If (e.KeyValue = Keys.Up) Or (e.KeyValue = Keys.Down) Or (e.KeyValue = Keys.Enter) Then
             chekDGW()
         End If
 

@@ -79,8 +79,8 @@ Public Class StartPage
         opendialog.Filter = "MS Word DOC|*.DOC"
 
 
-        Dim Duia = opendialog.ShowDialog()
-        If Duia = DialogResult.OK Then
+        Dim DialogAnswer = opendialog.ShowDialog()
+        If DialogAnswer = DialogResult.OK Then
             Try
                 MainForm.TempWordName = opendialog.FileName
                 RegistrationCheck.TopMost = True
