@@ -102,8 +102,6 @@ Partial Public Class FormEpicrisis
             End If
         Next
 
-        Dim Massstroka_vremen(999) As String
-
         'удаляем все одинаковые элементы
         For i As Integer = 0 To RowCount - 1
             ' Later copies of a category are blanked, leaving one slot per distinct name. "" and
@@ -309,12 +307,9 @@ Partial Public Class FormEpicrisis
         If ProgressBarWork.Maximum >= 2 Then
             ProgressBarWork.Maximum = ProgressBarWork.Maximum - 2
         End If
-        Dim SumCol As Integer = Collection_GoodNames.Count + Collection_NeutralNames.Count + Collection_BadlyNames.Count
-
-        Dim ModusOfWork As String = MainForm.WorkModus
         ' Only WORD mode writes anything. In any other mode the method just filters, bands and
         ' sizes the progress bar, then makes all rows visible again.
-        If ModusOfWork = "WORD" Then
+        If MainForm.WorkModus = "WORD" Then
             DocWordIn.Application.Selection.EndOf()
             If FirstTimeCome = True Then
                 MyTableWord.Rows.Add()

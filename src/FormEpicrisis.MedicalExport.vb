@@ -22,12 +22,11 @@ Partial Public Class FormEpicrisis
             '#####################################
             For i = 0 To backStart - 1
                 Dim FindStringName As String = DataGridViewEpicrise(FindStringX, i).Value
-                Dim FindStringGroupName As String = GrpName
                 ' A row stays visible only if all four tests pass. Its group name must start with
                 ' GrpName, ignoring case. Its date must equal the date shown in the combo box. Its
                 ' Disperison must be at or below the threshold in LabelDisp. Its IDGROUP must
                 ' equal GrpID. Each match adds one to the progress maximum.
-                If FindStringName.ToLower.IndexOf(FindStringGroupName.ToLower) = 0 And ComboBoxDate.Text = DataGridViewEpicrise("Date", i).Value And DataGridViewEpicrise("Disperison", i).Value <= LabelDisp.Text And GrpID = DataGridViewEpicrise("IDGROUP", i).Value Then
+                If FindStringName.ToLower.IndexOf(GrpName.ToLower) = 0 And ComboBoxDate.Text = DataGridViewEpicrise("Date", i).Value And DataGridViewEpicrise("Disperison", i).Value <= LabelDisp.Text And GrpID = DataGridViewEpicrise("IDGROUP", i).Value Then
                     DataGridViewEpicrise.Rows(i).Visible = True
                     FlagSelected = True
                     ProgressBarWork.Maximum = ProgressBarWork.Maximum + 1

@@ -500,7 +500,7 @@ Public Class FormSetting
 
         ProgressBar1.Style = System.Windows.Forms.ProgressBarStyle.Marquee
         MakePanelSave(True)
-        LabelSaveSetting.Text = My.Resources.MyStrings.СheckingUpdates
+        LabelSaveSetting.Text = My.Resources.MyStrings.CheckingUpdates
         Me.Refresh()
         Threading.Thread.Sleep(500)
 

@@ -50,8 +50,8 @@ Public Class MainForm
 			Case "First Reg Dll"
 				MsgBox(My.Resources.MyStrings.FirstRegDll_MsgBox, MsgBoxStyle.SystemModal)
 
-			Case "Сhoose settings"
-				MsgBox(My.Resources.MyStrings.СhooseSettings_MsgBox, MsgBoxStyle.SystemModal)
+			Case "Choose settings"
+				MsgBox(My.Resources.MyStrings.ChooseSettings_MsgBox, MsgBoxStyle.SystemModal)
 
 			Case "Folder is not created"
 				MsgBox(AddMessage + " " + My.Resources.MyStrings.FolderIsNotCreated_MsgBox, MsgBoxStyle.SystemModal)
@@ -189,7 +189,7 @@ Public Class MainForm
 
 		Me.TopMost = False
 
-		OkCopyToReport.globalt = 0
+		OkCopyToReport.Ticks = 0
 		OkCopyToReport.Width = Screen.PrimaryScreen.Bounds.Width
 		OkCopyToReport.Height = Screen.PrimaryScreen.Bounds.Height
 		OkCopyToReport.TopMost = True
@@ -538,7 +538,7 @@ Public Class MainForm
 		' report is created.
 		If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "WorkModus", Nothing) = Nothing Then
 			PlayAudioPung()
-			MessageGenerator("Сhoose settings", "")
+			MessageGenerator("Choose settings", "")
 			FormSetting.ShowDialog()
 		End If
 
@@ -1699,7 +1699,7 @@ Public Class MainForm
 
 			Me.TopMost = False
 
-			OkCopyToReport.globalt = 0
+			OkCopyToReport.Ticks = 0
 			OkCopyToReport.Width = Me.Width
 			OkCopyToReport.Height = Me.Height
 			OkCopyToReport.TopMost = True

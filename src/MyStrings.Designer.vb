@@ -751,18 +751,18 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized string similar to Checking for updates....
         '''</summary>
-        Friend Shared ReadOnly Property СheckingUpdates() As String
+        Friend Shared ReadOnly Property CheckingUpdates() As String
             Get
-                Return ResourceManager.GetString("СheckingUpdates", resourceCulture)
+                Return ResourceManager.GetString("CheckingUpdates", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized string similar to Please choose the settings first..
         '''</summary>
-        Friend Shared ReadOnly Property СhooseSettings_MsgBox() As String
+        Friend Shared ReadOnly Property ChooseSettings_MsgBox() As String
             Get
-                Return ResourceManager.GetString("СhooseSettings_MsgBox", resourceCulture)
+                Return ResourceManager.GetString("ChooseSettings_MsgBox", resourceCulture)
             End Get
         End Property
     End Class

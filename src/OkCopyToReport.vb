@@ -4,16 +4,16 @@
 ''' </summary>
 Public Class OkCopyToReport
 
-    Public globalt As Integer = 0
+    Public Ticks As Integer = 0
 
     Private Sub OkCopyToReport_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         TimerClose.Enabled = True
     End Sub
 
     Private Sub TimerClose_Tick(sender As Object, e As System.EventArgs) Handles TimerClose.Tick
-        globalt += 1
+        Ticks += 1
         ' 8 ticks of 100 ms
-        If globalt >= 8 Then
+        If Ticks >= 8 Then
             TimerClose.Enabled = False
             Me.Close()
         End If

@@ -12,7 +12,7 @@ Public Class ReportTests
     Public Sub Start_GoesFromLicenceDialogThroughFirstRunSettingsToStartPage()
         Assert.Equal(Forms.FormSecureValidVersion.Text, StartTexts(0))
         Assert.Equal(ScreenReport.My.Resources.MyStrings.FirstRegDll_MsgBox, StartTexts(1))
-        Assert.Equal(ScreenReport.My.Resources.MyStrings.СhooseSettings_MsgBox, StartTexts(2))
+        Assert.Equal(ScreenReport.My.Resources.MyStrings.ChooseSettings_MsgBox, StartTexts(2))
         Assert.StartsWith(ScreenReport.My.Resources.MyStrings.Setting_Text, StartTexts(3))
         Assert.Equal(ScreenReport.My.Resources.MyStrings.RealyClose, StartTexts(5))
         Assert.Equal("WORD", My.Computer.Registry.GetValue(Key, "WorkModus", Nothing))
