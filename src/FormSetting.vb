@@ -51,7 +51,7 @@ Public Class FormSetting
         If TextBoxFooter.Text = "" Then TextBoxFooter.Text = " "
         If TextBox_Message_Adresse_Footer.Text = "" Then TextBox_Message_Adresse_Footer.Text = " "
         If TextBox_Message_Phone_Footer.Text = "" Then TextBox_Message_Phone_Footer.Text = " "
-        Dim Check_Title As New Integer
+        Dim Check_Title As Integer
         Check_Title = Len(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title", ""))
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Title", TextBoxTitle.Text)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Footer", TextBoxFooter.Text)
@@ -65,8 +65,6 @@ Public Class FormSetting
         MainForm.Message_Adresse_Footer = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Adresse", " ")
         MainForm.Message_Phone_Footer = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "Phone", " ")
 
-        Dim WorkModus As String = ""
-        WorkModus = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "WorkModus", "TXT")
         If RadioButtonWord.Checked = True Then
             MainForm.WorkModus = "WORD"
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELSAVEX\ScreenReport\1.0\UserSetting", "WorkModus", "WORD")
@@ -480,7 +478,7 @@ Public Class FormSetting
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDeletePraxisImage.Click
+    Private Sub ButtonDeletePraxisImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDeletePraxisImage.Click
         My.Settings.DirToMainImage = Nothing
         PictureBoxMainImage.Image = Nothing
     End Sub
